@@ -121,14 +121,14 @@ Partial Public Class Form1
 
                             Dim item As New TreeNode
                             ' The number is converted to text implicitly. The bare index goes
-                            ' under node 1, and "Action." plus the index goes under node 2.
+                            ' under node 1, and "PointDonne." plus the index goes under node 2.
                             item.Text = Instancepoints
                             item.ImageIndex = 2
                             item.SelectedImageIndex = 2
                             TreeView1.Nodes.Item(1).Nodes.Add(item)
 
                             Dim item2 As New TreeNode
-                            item2.Text = "Action." & Instancepoints
+                            item2.Text = "PointDonne." & Instancepoints
                             item2.ImageIndex = 2
                             item2.SelectedImageIndex = 2
                             TreeView1.Nodes.Item(2).Nodes.Add(item2)

@@ -374,9 +374,11 @@ Partial Public Class Form1
         e.Graphics.DrawString("CINEGRAPH                le " & My.Computer.Clock.LocalTime.Date.ToShortDateString, Form7.Font, Brushes.Black, 10, z + decaly)
 
 
-        ' The comparison runs inside the same print event, after the title has been drawn.
+        ' The comparison runs inside the same print event, after the title has been drawn, and
+        ' its report is written below the title.
         If Form6.CheckBox3.Checked = True Then
             comparaison()
+            e.Graphics.DrawString(rapport, Me.Font, Brushes.Black, 10, z + decaly + 30)
         End If
 
     End Sub

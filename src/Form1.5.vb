@@ -37,7 +37,7 @@ Partial Public Class Form1
 
 
                     Dim nvnoeud1 As New TreeNode
-                    nvnoeud1.Text = "Vitesse." & compteurPT
+                    nvnoeud1.Text = "PointDonne." & compteurPT
                     nvnoeud1.ImageIndex = 2
                     nvnoeud1.SelectedImageIndex = 2
                     TreeView1.Nodes(2).Nodes.Add(nvnoeud1)
@@ -84,7 +84,7 @@ Partial Public Class Form1
                                     Next
                                     compteurPT = compteurPT - 1
                                     ' Point nodes are labelled 1 to compteurPT and velocity nodes
-                                    ' Vitesse.1 onward. After the shift, dropping the last node of
+                                    ' PointDonne.1 onward. After the shift, dropping the last node of
                                     ' each branch keeps both lists numbered in order without
                                     ' renaming.
                                     TreeView1.Nodes(1).LastNode.Remove()
