@@ -8,16 +8,17 @@ Public Class Form2
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim n As Integer = CInt(Me.Tag)
         With Form1.Trace(n)
-            .Dir = Not RadioButton4.Checked
-            ' Pt2 takes the chosen axis; a point with no length on it gets 100 px, so the line
-            ' stays defined. "Autre" keeps the Pt2 given by the click (Form1.Etat4).
-            If RadioButton1.Checked Then
+            ' A direction newly put on an axis gets its Pt2 100 px to the right of, or above, the
+            ' point; one already on that axis keeps its side, which gives the arrow's sense.
+            ' "Autre" keeps the Pt2 given by the click (Form1.Etat4).
+            If RadioButton1.Checked AndAlso Not (.Dir AndAlso .Pt2.y = .Coords.y AndAlso .Pt2.x <> .Coords.x) Then
+                .Pt2.x = .Coords.x + 100
                 .Pt2.y = .Coords.y
-                If .Pt2.x = .Coords.x Then .Pt2.x = .Coords.x + 100
-            ElseIf RadioButton2.Checked Then
+            ElseIf RadioButton2.Checked AndAlso Not (.Dir AndAlso .Pt2.x = .Coords.x AndAlso .Pt2.y <> .Coords.y) Then
                 .Pt2.x = .Coords.x
-                If .Pt2.y = .Coords.y Then .Pt2.y = .Coords.y - 100
+                .Pt2.y = .Coords.y - 100
             End If
+            .Dir = Not RadioButton4.Checked
             .IntensiteC = RadioButton7.Checked
             .Intensite = If(RadioButton7.Checked AndAlso TextBox1.Text <> "", CSng(TextBox1.Text), 0)
             .Sens = CheckBox1.Checked

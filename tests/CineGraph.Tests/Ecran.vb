@@ -5,15 +5,26 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs a test on a fresh STA thread, so that it gets its own default instances (My.Forms) of
-''' Form1 and the other windows, and answers the modal windows (MsgBox, ShowDialog) that the
-''' program opens, as a person would, from a timer.
+''' Form1 and the other windows, and answers the modal windows (MsgBox, dialogs) that the program
+''' opens, as a person would, from a timer: no test waits on one.
 ''' </summary>
 Public Class Ecran
+
+    ''' <summary>The button that answers the next message boxes, and the texts they showed.</summary>
+    Public Shared Reponse As DialogResult
+    Public Shared Messages As List(Of String)
 
     Public Shared Sub Lancer(ByVal travail As Action)
         Dim erreur As Exception = Nothing
         Dim fil As New Thread(Sub()
                                   Try
+                                      Reponse = DialogResult.OK
+                                      Messages = New List(Of String)
+                                      Quand(Function(f) f.GetType().Name = "MessageBoxForm",
+                                            Sub(f)
+                                                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                                f.DialogResult = Reponse
+                                            End Sub)
                                       travail()
                                   Catch ex As Exception
                                       erreur = ex
@@ -37,7 +48,7 @@ Public Class Ecran
         Return f
     End Function
 
-    ''' <summary>Each time a window with this title-or-type shows up, runs the action on it.</summary>
+    ''' <summary>Each time a visible window matches, runs the action on it.</summary>
     Public Shared Sub Quand(ByVal choisir As Func(Of Form, Boolean), ByVal agir As Action(Of Form))
         Dim minuterie As New Windows.Forms.Timer With {.Interval = 30}
         AddHandler minuterie.Tick, Sub()
@@ -51,24 +62,28 @@ Public Class Ecran
         minuterie.Start()
     End Sub
 
-    ''' <summary>Answers every message box with the button that gives this result.</summary>
-    Public Shared Sub Repondre(ByVal reponse As DialogResult)
-        Quand(Function(f) f.GetType().Name = "MessageBoxForm", Sub(f) Bouton(f, reponse).PerformClick())
+    ''' <summary>Answers the next file dialog titled so with this path (Nothing: Cancel).</summary>
+    Public Shared Sub Fichier(ByVal titre As String, ByVal chemin As String)
+        Dim fait As Boolean = False
+        Quand(Function(f) Not fait AndAlso f.Text = titre,
+              Sub(f)
+                  fait = True
+                  If chemin Is Nothing Then
+                      f.DialogResult = DialogResult.Cancel
+                  Else
+                      Tous(f).OfType(Of ComboBox)().ElementAt(1).Text = chemin
+                      Tous(f).OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                  End If
+              End Sub)
     End Sub
-
-    Public Shared Function Bouton(ByVal f As Form, ByVal reponse As DialogResult) As Button
-        Return Tous(f).OfType(Of Button)().First(Function(b) b.DialogResult = reponse)
-    End Function
 
     Public Shared Function Tous(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Tous(x)))
     End Function
 
-    ''' <summary>Raises a mouse event on a control (OnMouseClick, OnMouseDown, ...).</summary>
-    Public Shared Sub Souris(ByVal c As Control, ByVal evenement As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal bouton As MouseButtons = MouseButtons.Left)
-        Dim clics As Integer = If(evenement = "OnMouseDoubleClick", 2, 1)
-        Declencher(c, evenement, New MouseEventArgs(bouton, clics, x, y, 0))
-    End Sub
+    Public Shared Function Bouton(ByVal f As Form, ByVal texte As String) As Button
+        Return Tous(f).OfType(Of Button)().First(Function(b) b.Text = texte)
+    End Function
 
     ''' <summary>Calls a control's protected On... method, so its event reaches the handlers.</summary>
     Public Shared Sub Declencher(ByVal c As Object, ByVal evenement As String, ByVal args As EventArgs)
@@ -77,11 +92,43 @@ Public Class Ecran
         Application.DoEvents()
     End Sub
 
-    ''' <summary>A left click on the drawing at (x, y): down, up and click, as the form gets them.</summary>
+    Public Shared Sub Souris(ByVal c As Control, ByVal evenement As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal bouton As MouseButtons = MouseButtons.Left)
+        Declencher(c, evenement, New MouseEventArgs(bouton, If(evenement = "OnMouseDoubleClick", 2, 1), x, y, 0))
+    End Sub
+
+    ''' <summary>A click on the drawing at (x, y): move, down, up and click, as the form gets them.</summary>
     Public Shared Sub Clic(ByVal f As Form, ByVal x As Integer, ByVal y As Integer, Optional ByVal bouton As MouseButtons = MouseButtons.Left)
         Souris(f, "OnMouseMove", x, y, MouseButtons.None)
         Souris(f, "OnMouseDown", x, y, bouton)
         Souris(f, "OnMouseUp", x, y, bouton)
         Souris(f, "OnMouseClick", x, y, bouton)
     End Sub
+
+    ''' <summary>Double-click on a node of Form1's tree, found by its text.</summary>
+    Public Shared Sub Noeud(ByVal f As Global.CineGraph.Form1, ByVal texte As String)
+        f.TreeView1.SelectedNode = Tous(f.TreeView1.Nodes)(texte)
+        Souris(f.TreeView1, "OnMouseDoubleClick", 5, 5)
+    End Sub
+
+    Private Shared Function Tous(ByVal noeuds As TreeNodeCollection) As Dictionary(Of String, TreeNode)
+        Dim d As New Dictionary(Of String, TreeNode)
+        For Each n As TreeNode In noeuds
+            d(n.Text) = n
+            For Each p In Tous(n.Nodes) : d(p.Key) = p.Value : Next
+        Next
+        Return d
+    End Function
+
+    ''' <summary>Places the points of the solid as a student does: "Bilan des vitesses", clicks, right click.</summary>
+    Public Shared Sub Placer(ByVal f As Global.CineGraph.Form1, ByVal ParamArray points As Point())
+        Noeud(f, "Bilan des vitesses")
+        For Each p In points
+            Clic(f, p.X, p.Y)
+        Next
+        Clic(f, 5, 600, MouseButtons.Right)
+    End Sub
+
+    Public Shared Function Temporaire() As String
+        Return IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+    End Function
 End Class
