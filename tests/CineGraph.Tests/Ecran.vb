@@ -25,6 +25,8 @@ Public Class Ecran
                                                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
                                                 f.DialogResult = Reponse
                                             End Sub)
+                                      Chemins = New Queue(Of String)
+                                      Quand(Function(f) Chemins.Count > 0 AndAlso Tous(f).Any(Function(c) c.GetType().Name = "MWFFileView"), AddressOf RepondreAuxFichiers)
                                       travail()
                                   Catch ex As Exception
                                       erreur = ex
@@ -62,19 +64,21 @@ Public Class Ecran
         minuterie.Start()
     End Sub
 
-    ''' <summary>Answers the next file dialog titled so with this path (Nothing: Cancel).</summary>
-    Public Shared Sub Fichier(ByVal titre As String, ByVal chemin As String)
-        Dim fait As Boolean = False
-        Quand(Function(f) Not fait AndAlso f.Text = titre,
-              Sub(f)
-                  fait = True
-                  If chemin Is Nothing Then
-                      f.DialogResult = DialogResult.Cancel
-                  Else
-                      Tous(f).OfType(Of ComboBox)().ElementAt(1).Text = chemin
-                      Tous(f).OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-                  End If
-              End Sub)
+    ''' <summary>Answers the next file dialog with this path (Nothing: Cancel), in order.</summary>
+    Public Shared Sub Fichier(ByVal chemin As String)
+        Chemins.Enqueue(chemin)
+    End Sub
+
+    Private Shared Chemins As Queue(Of String)
+
+    Private Shared Sub RepondreAuxFichiers(ByVal f As Form)
+        Dim chemin = Chemins.Dequeue()
+        If chemin Is Nothing Then
+            f.DialogResult = DialogResult.Cancel
+        Else
+            Tous(f).OfType(Of ComboBox)().ElementAt(1).Text = chemin
+            Tous(f).OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+        End If
     End Sub
 
     Public Shared Function Tous(ByVal c As Control) As IEnumerable(Of Control)
@@ -126,6 +130,7 @@ Public Class Ecran
             Clic(f, p.X, p.Y)
         Next
         Clic(f, 5, 600, MouseButtons.Right)
+        Messages.Clear()    ' DefAM's help
     End Sub
 
     Public Shared Function Temporaire() As String

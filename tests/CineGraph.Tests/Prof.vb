@@ -1,0 +1,88 @@
+''' <summary>Teacher mode: unlocking, the password, the comparison and the correction.</summary>
+Public Class Prof
+
+    Public Shared Sub Debloquer(ByVal f As Global.CineGraph.Form1, ByVal mdp As String)
+        f.DébloquerToolStripMenuItem.PerformClick()
+        Dim d = Global.CineGraph.My.MyProject.Forms.Form5
+        d.TextBox1.Text = mdp
+        d.Button1.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub SeulLeBonMotDePasseOuvreLesActionsDuProf()
+        Ecran.Lancer(Sub()
+                         Dim f = Ecran.Principal()
+                         Analyse.Solide(f)
+                         f.CorrigerLeBAMEToolStripMenuItem.PerformClick()
+                         Assert.Equal({"Attention pour effectuer cette action il faut débloquer le mode prof."}, Ecran.Messages)
+                         Dim d = Global.CineGraph.My.MyProject.Forms.Form5
+                         Assert.True(d.Visible)
+                         Debloquer(f, Global.CineGraph.My.MySettings.Default.mdp & "x")
+                         Assert.False(f.ModeProf)
+                         Assert.Equal("Mot de passe incorrect.", Ecran.Messages.Last())
+                         Debloquer(f, Global.CineGraph.My.MySettings.Default.mdp)
+                         Assert.True(f.ModeProf)
+                         Assert.False(d.Visible)
+                         ' The correction: each unknown point's theoretical speed and its error.
+                         f.CorrigerLeBAMEToolStripMenuItem.PerformClick()
+                         Assert.EndsWith(vbNewLine & "Vitesse 3 = 5 m.s-1 soit 10 % d'erreur", Ecran.Messages.Last())
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LeNouveauMotDePasseDebloqueEtLAncienPlus()
+        Dim ancien = Global.CineGraph.My.MySettings.Default.mdp
+        Try
+            Ecran.Lancer(Sub()
+                             Dim f = Ecran.Principal()
+                             Debloquer(f, ancien)
+                             Dim saisie = "annule"
+                             Ecran.Quand(Function(x) x Is Global.CineGraph.My.MyProject.Forms.Dialog1,
+                                         Sub(x)
+                                             Dim d = CType(x, Global.CineGraph.Dialog1)
+                                             d.TextBox1.Text = saisie
+                                             If saisie = "annule" Then d.Cancel_Button.PerformClick() Else d.OK_Button.PerformClick()
+                                         End Sub)
+                             f.ChangerLeMotDePasseToolStripMenuItem.PerformClick()
+                             Assert.Equal(ancien, Global.CineGraph.My.MySettings.Default.mdp)
+                             saisie = "nouveau"
+                             f.ChangerLeMotDePasseToolStripMenuItem.PerformClick()
+                             Assert.Equal("nouveau", Global.CineGraph.My.MySettings.Default.mdp)
+                         End Sub)
+            Ecran.Lancer(Sub()
+                             Dim f = Ecran.Principal()
+                             Debloquer(f, ancien)
+                             Assert.False(f.ModeProf)
+                             Debloquer(f, "nouveau")
+                             Assert.True(f.ModeProf)
+                         End Sub)
+        Finally
+            Global.CineGraph.My.MySettings.Default.mdp = ancien
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaComparaisonAvecUnFichierDeReferenceDonneSonRapport()
+        Dim reference = Ecran.Temporaire()
+        Ecran.Lancer(Sub()
+                         Dim f = Ecran.Principal()
+                         Analyse.Solide(f)
+                         f.TraceCompl(1).Intensite = 5
+                         f.Trace(2).Coords.x = 160
+                         f.SaveXML(reference)
+                         f.Trace(2).Coords.x = 140
+                         f.TraceCompl(1).Intensite = 4.7
+                         f.ComparerToolStripMenuItem.PerformClick()
+                         Assert.Equal(1, Ecran.Messages.Count)
+                         Debloquer(f, Global.CineGraph.My.MySettings.Default.mdp)
+                         Ecran.Fichier(reference)
+                         f.ComparerToolStripMenuItem.PerformClick()
+                         f.ComparerLeCorrToolStripMenuItem.PerformClick()
+                         Dim rapport = Ecran.Messages.Last()
+                         Assert.StartsWith("Rapport :", rapport)
+                         Assert.Contains("1 point(s) mal(s) placé(s).", rapport)
+                         Assert.Contains("Le bilan cinématique du document analysé devait donner comme résultats :", rapport)
+                     End Sub)
+        IO.File.Delete(reference)
+    End Sub
+End Class
