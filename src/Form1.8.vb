@@ -42,8 +42,8 @@ Partial Public Class Form1
                     TraceCompl(J).CheckPT = False
                 Next
                 Dim posit As String
-                ' Only the last character is taken, e.g. "L.3" gives 3.
-                posit = Microsoft.VisualBasic.Right(TreeView1.SelectedNode.Text, 1)
+                ' The number follows the two-character prefix, e.g. "L.12" gives 12.
+                posit = Mid(TreeView1.SelectedNode.Text, 3)
                 ' Only nodes whose text begins with one of these prefixes select a complementary
                 ' trace; other labels leave every trace unselected.
                 If Microsoft.VisualBasic.Left(TreeView1.SelectedNode.Text, 2) = "P." Or Microsoft.VisualBasic.Left(TreeView1.SelectedNode.Text, 2) = "L." Or Microsoft.VisualBasic.Left(TreeView1.SelectedNode.Text, 2) = "V." Then TraceCompl(posit).CheckPT = True 'donne au Y composantes la valeur True car elle est Active (affichage rectangle)
@@ -59,7 +59,7 @@ Partial Public Class Form1
             ' highlight. Non-numeric text or no selection throws and is ignored.
             Trace(TreeView1.SelectedNode.Text).CheckPT = False
             Dim posit As String
-            posit = Microsoft.VisualBasic.Right(TreeView1.SelectedNode.Text, 1)
+            posit = Mid(TreeView1.SelectedNode.Text, 3)
             TraceCompl(posit).CheckPT = False
         Catch err As System.Exception
             'ne peut comparer deux types différents

@@ -78,4 +78,22 @@ Public Class Points
                          Assert.Equal(f.Etat0, f.ToolStripStatusLabel1.Text)
                      End Sub)
     End Sub
+
+    <Fact>
+    Public Sub LArbreSelectionneLePointOuLeTraceDeSonNoeud()
+        Ecran.Lancer(Sub()
+                         Dim f = Ecran.Principal()
+                         Ecran.Placer(f, New Point(100, 100), New Point(200, 100))
+                         For i = 1 To 12
+                             f.Button2.PerformClick()
+                             Ecran.Clic(f, 20 * i, 300)
+                         Next
+                         f.TreeView1.SelectedNode = f.TreeView1.Nodes(1).Nodes(1)
+                         Assert.True(f.Trace(2).CheckPT)
+                         f.TreeView1.SelectedNode = f.TreeView1.Nodes(3).Nodes(11)
+                         Assert.False(f.Trace(2).CheckPT)
+                         Assert.True(f.TraceCompl(12).CheckPT)
+                         Assert.False(f.TraceCompl(2).CheckPT)
+                     End Sub)
+    End Sub
 End Class
