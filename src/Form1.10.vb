@@ -105,6 +105,7 @@ Partial Public Class Form1
                         Trace(Instancepoints).IntensiteC = ChercheAttribut(oXMLNodeSoeur.Attributes, "INTENSITEC")
                         Trace(Instancepoints).Sens = ChercheAttribut(oXMLNodeSoeur.Attributes, "SENS")
                         Trace(Instancepoints).centrerota = ChercheAttribut(oXMLNodeSoeur.Attributes, "CENTREROTA")
+                        Trace(Instancepoints).ImageFond = ChercheAttribut(oXMLNodeSoeur.Attributes, "IMAGE")
 
                         Try
                             ' A missing comment is stored as "", because ChercheAttribut never
@@ -169,9 +170,9 @@ Partial Public Class Form1
                         TraceCompl(InstanceTC).Sens = ChercheAttribut(oXMLNodeSoeur.Attributes, "SENS")
 
                         Dim couleur As New Drawing.Color
-                        ' Color.FromName gives a colour with all ARGB bits zero for an unknown or
-                        ' missing name, so that pen draws nothing visible.
-                        couleur = Drawing.Color.FromName(ChercheAttribut(oXMLNodeSoeur.Attributes, "COUL"))
+                        ' FromHtml reads a known name such as "Black" or an HTML code such as "#FF8080";
+                        ' a missing attribute gives Color.Empty, so that pen draws nothing visible.
+                        couleur = Drawing.ColorTranslator.FromHtml(ChercheAttribut(oXMLNodeSoeur.Attributes, "COUL"))
 
                         TraceCompl(InstanceTC).coul = New Drawing.Pen(couleur, 1)
 

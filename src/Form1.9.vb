@@ -283,9 +283,9 @@ Partial Public Class Form1
                 action.SetAttribute("TYPE", .type)
                 action.SetAttribute("INTENSITE", .Intensite)
                 action.SetAttribute("SENS", .Sens)
-                ' Only the colour name is stored, for example "Black" for Pens.Black, not the
-                ' whole pen.
-                action.SetAttribute("COUL", .coul.Color.Name)
+                ' Only the colour is stored, not the whole pen: its name, for example "Black" for
+                ' Pens.Black, or an HTML code such as "#FF8080" for a colour with no name.
+                action.SetAttribute("COUL", Drawing.ColorTranslator.ToHtml(.coul.Color))
 
             End With
             trace2.AppendChild(action)

@@ -22,9 +22,14 @@ Public Class Fichiers
     <Fact>
     Public Sub EnregistrerNouveauPuisOuvrirRendLaMemeEtude()
         Dim chemin = Ecran.Temporaire()
+        Dim photo = Image.Photo()
+        Dim rose = Color.FromArgb(255, 128, 128)    ' a colour with no name
         Ecran.Lancer(Sub()
                          Dim f = Ecran.Principal()
+                         Ecran.Fichier(photo)
+                         f.ChargerUneImageToolStripMenuItem.PerformClick()
                          Etude(f)
+                         f.TraceCompl(1).coul = New Pen(rose, 1)
                          f.TrackBar1.Value = 500
                          Ecran.Fichier(chemin)
                          f.EnregistrerToolStripMenuItem.PerformClick()
@@ -34,8 +39,11 @@ Public Class Fichiers
                          Assert.Equal(0, f.compteurTC)
                          Assert.Equal(0, f.TreeView1.Nodes(1).Nodes.Count)
                          Ecran.Fichier(chemin)
-                         Ecran.Fichier(Nothing)    ' the photo of the study is not on disk: no new one
+                         Ecran.Fichier(Nothing)    ' cancels the image dialog, which must not come
                          f.OuvrirToolStripMenuItem.PerformClick()
+                         Assert.Equal(photo, f.Trace(0).ImageFond)
+                         Assert.Equal("image récupérée", f.TreeView1.Nodes(0).FirstNode.Text)
+                         Assert.Equal(rose.ToArgb(), f.TraceCompl(1).coul.Color.ToArgb())
                          Assert.Equal(2, f.compteurPT)
                          Assert.Equal(1, f.compteurTC)
                          With f.Trace(1)
@@ -55,6 +63,7 @@ Public Class Fichiers
                          Assert.Equal("V.1", f.TreeView1.Nodes(3).Nodes(0).Text)
                      End Sub)
         IO.File.Delete(chemin)
+        IO.File.Delete(photo)
     End Sub
 
     <Fact>
