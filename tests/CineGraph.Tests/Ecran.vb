@@ -96,7 +96,9 @@ Public Class Ecran
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A mouse event at (x, y); the real pointer goes there first, so that a real motion event agrees.</summary>
     Public Shared Sub Souris(ByVal c As Control, ByVal evenement As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal bouton As MouseButtons = MouseButtons.Left)
+        Cursor.Position = c.PointToScreen(New Point(x, y))
         Declencher(c, evenement, New MouseEventArgs(bouton, If(evenement = "OnMouseDoubleClick", 2, 1), x, y, 0))
     End Sub
 
