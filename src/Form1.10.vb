@@ -35,7 +35,8 @@ Partial Public Class Form1
                     oXMLRacine = oXMLDoc.DocumentElement
 
                 Catch ex As Exception
-
+                    ' A file that fails to load leaves no root, whatever an earlier load left.
+                    oXMLRacine = Nothing
                 End Try
 
         End Select
@@ -384,7 +385,8 @@ Partial Public Class Form1
                     oXMLRacine = oXMLDoc.DocumentElement
 
                 Catch ex As Exception
-
+                    ' A file that fails to load leaves no root, whatever an earlier load left.
+                    oXMLRacine = Nothing
                 End Try
 
         End Select
@@ -552,7 +554,7 @@ Partial Public Class Form1
         ' Each compared point is scaled by 1 - valzoomc/40 and then shifted by the scroll offset.
         ' For example, valzoomc = 4 gives a factor of 0.9, so x = 200 with deltaxc = 30 becomes
         ' 200*0.9 - 30 = 150. valzoomc = 40 collapses every point to minus the offset.
-        For indexp = 1 To compteurPT
+        For indexp = 1 To compteurPTC
 
 
             TraceC(indexp).Pt2.x = TraceC(indexp).Pt2.x * (1 - (valzoomc / 40)) - deltaxc

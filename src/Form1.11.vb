@@ -35,7 +35,10 @@ Partial Public Class Form1
                 rapport = rapport & vbNewLine & compteurPTC - k - l & " point(s) mal(s) placé(s)."
             End If
             k = 0
+            ' A reference point with no drawn point near it (table(j) = 0) is already counted as
+            ' badly placed, so its definition and speed are not compared.
             For j = 1 To compteurPTC
+                If table(j) = 0 Then Continue For
                 If TraceC(j).IntensiteC <> Trace(table(j)).IntensiteC Then
                     k += 1
                 Else
@@ -49,6 +52,7 @@ Partial Public Class Form1
             End If
             k = 0
             For j = 1 To compteurPTC
+                If table(j) = 0 Then Continue For
                 If ListeResultC(j).connu = False Then
                     ' Unknown speeds are compared through TraceCompl, known ones through Trace; a
                     ' ratio strictly between 0.9 and 1.1 counts as within 10%.
@@ -62,6 +66,7 @@ Partial Public Class Form1
             rapport = rapport & vbNewLine & k & " vitesse(s) bonne(s) à 10% d'erreur."
             l = 0
             For j = 1 To compteurPTC
+                If table(j) = 0 Then Continue For
                 If ListeResultC(j).connu = False Then
                     If TraceComplC(ListeResultC(j).index).Intensite / TraceCompl(ListeResult(table(j)).index).Intensite > 0.8 And TraceComplC(ListeResultC(j).index).Intensite / TraceCompl(ListeResult(table(j)).index).Intensite < 1.2 Then
                         l += 1
@@ -128,8 +133,9 @@ Partial Public Class Form1
             End If
         Next
 
-        ' More than one point of known speed is reported as unsolvable.
-        If nbIntensiteC > 1 Then
+        ' Exactly one point of known speed is needed: with none there is no speed to scale, with
+        ' more the system is reported unsolvable.
+        If nbIntensiteC <> 1 Then
             texteReso = " Système non résoluble."
             Exit Sub
         End If
@@ -174,9 +180,13 @@ Partial Public Class Form1
             ' The centre is where the two normals y = pente·x + intercepte cross.
             coordsctresx = (intercepte2 - intercepte1) / (pente1 - pente2)
             coordsctresy = coordsctresx * pente1 + intercepte1
-            ' Parallel normals give no finite centre, so every unknown point takes the known
-            ' speed; vitctres = −1 flags this case for Resolution.
-            If pente1 = pente2 Then
+            ' A horizontal speed has a vertical normal, of infinite slope: the centre is then on
+            ' that normal's x, on the other one.
+            If cointersectxouv = cocoxouv Then coordsctresx = cocoxouv : coordsctresy = coordsctresx * pente2 + intercepte2
+            If cointersectxferm = cocoxferm Then coordsctresx = cocoxferm : coordsctresy = coordsctresx * pente1 + intercepte1
+            ' Parallel normals, two vertical ones among them, give no finite centre, so every
+            ' unknown point takes the known speed; vitctres = −1 flags this case for Resolution.
+            If pente1 = pente2 Or (Double.IsInfinity(pente1) And Double.IsInfinity(pente2)) Then
                 vitctres = -1
                 intctres = 0
                 For y = 1 To compteurPT

@@ -34,10 +34,12 @@ Partial Public Class Form1
             Try
                 ' The image is scaled by 1 + ValZoom / 20. With ValZoom 10 an 800 px wide frame
                 ' prints 1200 px wide. If the file cannot be loaded the sheet prints without a
-                ' background.
-                e.Graphics.DrawImage(Image.FromFile(Trace(0).ImageFond), decalx, 30 + decaly, _
-                        CInt(Image.FromFile(Trace(0).ImageFond).Width + Image.FromFile(Trace(0).ImageFond).Width * ValZoom / 20), _
-                        CInt(Image.FromFile(Trace(0).ImageFond).Height + Image.FromFile(Trace(0).ImageFond).Height * ValZoom / 20))
+                ' background. The file is read once and released after drawing.
+                Using fond As Image = Image.FromFile(Trace(0).ImageFond)
+                    e.Graphics.DrawImage(fond, decalx, 30 + decaly, _
+                            CInt(fond.Width + fond.Width * ValZoom / 20), _
+                            CInt(fond.Height + fond.Height * ValZoom / 20))
+                End Using
             Catch ex As Exception
 
             End Try
@@ -226,6 +228,7 @@ Partial Public Class Form1
                         PenVit = New Drawing.Pen(TraceCompl(V).coul.Color, 1)
                         PenVit.DashStyle = Drawing2D.DashStyle.Dash
                         e.Graphics.DrawLine(PenVit, PtOriginavit.x, PtOriginavit.y, Pt2vit.x, Pt2vit.y)
+                        PenVit.Dispose()
 
 
                         e.Graphics.DrawLine(TraceCompl(V).coul, TraceCompl(V).coords.x - 5, TraceCompl(V).coords.y, TraceCompl(V).coords.x + 5, TraceCompl(V).coords.y)
@@ -258,12 +261,15 @@ Partial Public Class Form1
                         PenLimite = New Drawing.Pen(TraceCompl(V).coul.Color, 1)
                         PenLimite.DashStyle = Drawing2D.DashStyle.Dash
                         e.Graphics.DrawArc(PenLimite, xpgref, ypgref, hLimit, hLimit, 0, 360)
+                        PenLimite.Dispose()
                     Catch ex As Exception
                     End Try
 
-                    e.Graphics.DrawLine(TraceCompl(V).coul, TraceCompl(V).coords.x - 5, TraceCompl(V).coords.y + decaly, TraceCompl(V).coords.x + 5, TraceCompl(V).coords.y + decaly)
+                    ' The centre cross is drawn where the circle is, like every trace: the scroll
+                    ' only moves the photo.
+                    e.Graphics.DrawLine(TraceCompl(V).coul, TraceCompl(V).coords.x - 5, TraceCompl(V).coords.y, TraceCompl(V).coords.x + 5, TraceCompl(V).coords.y)
 
-                    e.Graphics.DrawLine(TraceCompl(V).coul, TraceCompl(V).coords.x, TraceCompl(V).coords.y + 5 + decaly, TraceCompl(V).coords.x, TraceCompl(V).coords.y - 5 + decaly)
+                    e.Graphics.DrawLine(TraceCompl(V).coul, TraceCompl(V).coords.x, TraceCompl(V).coords.y + 5, TraceCompl(V).coords.x, TraceCompl(V).coords.y - 5)
 
 
                 End If
@@ -347,9 +353,9 @@ Partial Public Class Form1
                             Next
 
                             If AffichText = True Then
-                                e.Graphics.DrawString("Vitesse." & D & vbCrLf & TraceCompl(V).Intensite & " m.s-1", Me.Font, Brushes.Brown, TraceCompl(V).coords.x, TraceCompl(V).coords.y + decaly)
+                                e.Graphics.DrawString("Vitesse." & D & vbCrLf & TraceCompl(V).Intensite & " m.s-1", Me.Font, Brushes.Brown, TraceCompl(V).coords.x, TraceCompl(V).coords.y)
                             Else
-                                e.Graphics.DrawString(vbCrLf & TraceCompl(V).Intensite & " m.s-1", Me.Font, Brushes.Brown, TraceCompl(V).coords.x, TraceCompl(V).coords.y + decaly)
+                                e.Graphics.DrawString(vbCrLf & TraceCompl(V).Intensite & " m.s-1", Me.Font, Brushes.Brown, TraceCompl(V).coords.x, TraceCompl(V).coords.y)
                             End If
                             TraceCompl(V).PtExt.x = PtExtrcompl.x
                             TraceCompl(V).PtExt.y = PtExtrcompl.y
@@ -364,10 +370,12 @@ Partial Public Class Form1
 
         End If
 
-        ' The title goes just below the scaled background image. If no image can be read, it goes
-        ' near the top at y = 10.
+        ' The title goes just below the scaled background image, which starts at y = 30. If no
+        ' image can be read, it goes near the top at y = 10.
         Try
-            z = CInt(Image.FromFile(Trace(0).ImageFond).Height + Image.FromFile(Trace(0).ImageFond).Height * ValZoom / 20)
+            Using fond As Image = Image.FromFile(Trace(0).ImageFond)
+                z = 30 + CInt(fond.Height + fond.Height * ValZoom / 20)
+            End Using
         Catch ex As Exception
             z = 10
         End Try
@@ -380,6 +388,7 @@ Partial Public Class Form1
             comparaison()
             e.Graphics.DrawString(rapport, Me.Font, Brushes.Black, 10, z + decaly + 30)
         End If
+        Pen.Dispose()
 
     End Sub
 

@@ -118,13 +118,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' The dialog result is not tested, so SaveXML is called with whatever FileName holds, even
-        ' after Cancel. Any error it raises ends the handler without a message.
+        ' Cancel saves nothing. An error that SaveXML raises is shown, so the study is not taken
+        ' for saved.
         On Error GoTo L0
-        SaveFileDialog1.ShowDialog()
-
-        SaveXML(SaveFileDialog1.FileName)
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then SaveXML(SaveFileDialog1.FileName)
+        Exit Sub
 L0:
+        MsgBox("Erreur d'enregistrement : " & Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
@@ -205,10 +205,10 @@ L0:
 
     Private Sub EnregistrerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnregistrerToolStripMenuItem.Click
         On Error GoTo L0
-        SaveFileDialog1.ShowDialog()
-
-        SaveXML(SaveFileDialog1.FileName)
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then SaveXML(SaveFileDialog1.FileName)
+        Exit Sub
 L0:
+        MsgBox("Erreur d'enregistrement : " & Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub PositionnerLimageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PositionnerLimageToolStripMenuItem.Click
@@ -324,7 +324,13 @@ L0:
 
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
 
-        ' Append is False, so the embedded LoupeCurseur resource replaces the file on every click.
+        ' A magnifier that is still running is left as it is: its file is in use. Before the first
+        ' start HasExited throws, and the magnifier is started.
+        Try
+            If Not ploupe.HasExited Then Exit Sub
+        Catch ex As InvalidOperationException
+        End Try
+        ' Append is False, so the embedded LoupeCurseur resource replaces the file on every start.
         My.Computer.FileSystem.WriteAllBytes(Application.StartupPath + "\LoupeCurseur.exe", My.Resources.LoupeCurseur, False)
         ploupe.StartInfo.FileName = My.Application.Info.DirectoryPath & "\LoupeCurseur.exe"
         ploupe.StartInfo.Verb = "Open"
@@ -364,6 +370,10 @@ L0:
     End Sub
 
     Private Sub ZoomCurseurToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomCurseurToolStripMenuItem.Click
+        Try
+            If Not ploupe.HasExited Then Exit Sub
+        Catch ex As InvalidOperationException
+        End Try
         My.Computer.FileSystem.WriteAllBytes(Application.StartupPath + "\LoupeCurseur.exe", My.Resources.LoupeCurseur, False)
         ploupe.StartInfo.FileName = My.Application.Info.DirectoryPath & "\LoupeCurseur.exe"
         ploupe.StartInfo.Verb = "Open"

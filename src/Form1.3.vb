@@ -25,7 +25,7 @@ Partial Public Class Form1
 
         ' on annule le cadre de dessin
         CurrentContext = BufferedGraphicsManager.Current
-        Backbuffer = CurrentContext.Allocate(Me.CreateGraphics, Me.DisplayRectangle)
+        Backbuffer = CurrentContext.Allocate(g, Me.DisplayRectangle)
 
 
         Backbuffer.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
@@ -43,8 +43,11 @@ Partial Public Class Form1
         Try
             ' The zoomed size is the native size times (1 + ValZoom / 20). For example, an 800 px
             ' wide photo at ValZoom 10 is drawn 1200 px wide, and at 0 it keeps its native size.
-            ' Any failure to load or draw leaves the plain white background.
-            Backbuffer.Graphics.DrawImage(Image.FromFile(Trace(0).ImageFond), HS, 30 + VS, CInt(Image.FromFile(Trace(0).ImageFond).Width + (Image.FromFile(Trace(0).ImageFond).Width * ValZoom / 20)), CInt(Image.FromFile(Trace(0).ImageFond).Height + (Image.FromFile(Trace(0).ImageFond).Height * ValZoom / 20)))
+            ' Any failure to load or draw leaves the plain white background. The file is read once
+            ' and released after drawing.
+            Using fond As Image = Image.FromFile(Trace(0).ImageFond)
+                Backbuffer.Graphics.DrawImage(fond, HS, 30 + VS, CInt(fond.Width + (fond.Width * ValZoom / 20)), CInt(fond.Height + (fond.Height * ValZoom / 20)))
+            End Using
 
         Catch ex As Exception
 
@@ -100,8 +103,8 @@ Partial Public Class Form1
                 ' moves each end by about 7071 px on both axes. The sign lost by Atan does not
                 ' matter here, because the line is drawn both ways.
                 n = 10000
-                ' A failed CInt conversion is caught here, which leaves ptcentreR and ptext
-                ' unchanged.
+                ' A failed CInt conversion (Pt2 on the point itself gives no direction) is caught
+                ' here, and both ends are put on the point, so no line is drawn.
                 Try
 
                     ptcentreR.x = CInt(Trace(j).Coords.x - Math.Cos(m) * n)
@@ -110,7 +113,8 @@ Partial Public Class Form1
                     ptext.X = CInt(Trace(j).Coords.x + Math.Cos(m) * n)
                     ptext.Y = CInt(Trace(j).Coords.y + Math.Sin(m) * n)
                 Catch ex As Exception
-
+                    ptcentreR = Trace(j).Coords
+                    ptext = Trace(j).Coords
                 End Try
 
                 ' The direction line is hidden once a velocity arrow is drawn or when the point is
@@ -285,6 +289,7 @@ Partial Public Class Form1
                     PenPT.DashStyle = Drawing2D.DashStyle.Dash
 
                     Backbuffer.Graphics.DrawLine(PenPT, ecoul.x, ecoul.y + VS, ecoul2.x, ecoul2.y + VS)
+                    PenPT.Dispose()
 
 
                     ' dessin du pt de haut de la ligne
@@ -323,6 +328,7 @@ Partial Public Class Form1
                 Catch ex As Exception
 
                 End Try
+                PenPT.Dispose()
 
                 ' dessin du pt de haut de la ligne
 
@@ -475,12 +481,15 @@ Partial Public Class Form1
         ' trace du 4eme vecteur
         ' verif que le vecteur dragué n'est pas nul
         If vecteurTMP.Trace Then
-            Backbuffer.Graphics.DrawLine(Pens.Green, vecteurTMP.Pt1.x, vecteurTMP.Pt1.y + VS, vecteurTMP.Pt1.x, vecteurTMP.Pt1.y + VS)
+            Backbuffer.Graphics.DrawLine(Pens.Green, vecteurTMP.Pt1.x, vecteurTMP.Pt1.y + VS, vecteurTMP.Pt2.x, vecteurTMP.Pt2.y + VS)
         End If
 
 
         ' Nothing is visible until the buffer is copied to the form here in a single operation.
         Backbuffer.Render()
+        Backbuffer.Dispose()
+        g.Dispose()
+        penTrajectoire.Dispose()
 
     End Sub
 

@@ -62,13 +62,14 @@ Partial Public Class Form1
 #Region "Gestion de la fermeture du programme"
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Any exception in this block, such as Kill on a process that was never started, is
-            ' swallowed and also skips the delete below, so closing always goes on.
+            ' Kill throws on a magnifier that was never started or has already ended; the error is
+            ' swallowed, so closing always goes on, and the file is deleted all the same below.
             ploupe.Kill()
-            ' Empty loop that only spends time before the delete; how long it takes depends on the
-            ' machine.
-            For k = 1 To 20000
-            Next
+            ' Waits until the killed magnifier has ended, so its file is no longer in use.
+            ploupe.WaitForExit(5000)
+        Catch ex As Exception
+        End Try
+        Try
             ' The file is looked for next to the running program, not in the current directory.
             My.Computer.FileSystem.DeleteFile(My.Application.Info.DirectoryPath + "\LoupeCurseur.exe")
         Catch ex As Exception

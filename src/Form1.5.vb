@@ -21,6 +21,9 @@ Partial Public Class Form1
                 If compteurPT < 10 Then
 
                     compteurPT += 1
+                    ' The slot may still hold a deleted point: the new point starts blank.
+                    Trace(compteurPT) = New MemoTrace
+                    ListeResult(compteurPT) = New MemoResult
                     Trace(compteurPT).Coords.x = e.X
                     Trace(compteurPT).Coords.y = e.Y
                     Trace(compteurPT).CheckPT = False
@@ -160,6 +163,8 @@ Partial Public Class Form1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                             End Select
+                            ' The points have moved down: the loop's old bound no longer holds.
+                            Exit For
                         End If
                     End If
                 End If
@@ -192,7 +197,7 @@ Partial Public Class Form1
                                 TreeView1.Nodes(3).Nodes.Item(index10 - 1).Text = Strings.Left(TreeView1.Nodes(3).Nodes.Item(index10).Text, 2) & index10
                             Next
                             TreeView1.Nodes(3).LastNode.Remove()
-
+                            Exit For
                         End If
                     End If
                 End If
@@ -201,9 +206,9 @@ Partial Public Class Form1
 
         If ToolStripStatusLabel1.Text = Etat5 Then
             If e.Button.ToString = "Left" Then
-                ' Free points (type 1) are checked against 1000 here. The other modes that add
-                ' entries check against 100.
-                If compteurTC < 1000 Then
+                ' Like the other modes that add entries, free points stop at TraceCompl's last
+                ' slot, 100.
+                If compteurTC < 100 Then
 
                     ' One click makes a complete free point and returns to Etat0. Etat0 is tested
                     ' earlier, so this click does not also select the new point.
@@ -415,10 +420,10 @@ Partial Public Class Form1
         End If
 
         ' Second click of a two-click line. It completes the entry started in Etat6 without
-        ' raising compteurTC.
+        ' raising compteurTC, which may then be 100, the last slot.
         If ToolStripStatusLabel1.Text = Etat7 Then
             If e.Button.ToString = "Left" Then
-                If compteurTC < 100 Then
+                If compteurTC <= 100 Then
 
 
                     TraceCompl(compteurTC).Pt2.x = e.X
@@ -533,7 +538,7 @@ Partial Public Class Form1
             If e.Button.ToString = "Left" Then
 
 
-                If compteurTC < 100 Then
+                If compteurTC <= 100 Then
                     TraceCompl(compteurTC).Pt2.x = e.X
                     TraceCompl(compteurTC).Pt2.y = e.Y
                     For index20 As Object = 1 To compteurPT 'recherche d'un point existant
@@ -645,7 +650,7 @@ Partial Public Class Form1
             If e.Button.ToString = "Left" Then
 
 
-                If compteurTC < 100 Then
+                If compteurTC <= 100 Then
                     TraceCompl(compteurTC).Pt2.x = e.X
                     TraceCompl(compteurTC).Pt2.y = e.Y
                     ' Intensity is the vector's pixel length times 3000 / slider^1.5. Example: a
@@ -763,7 +768,7 @@ Partial Public Class Form1
             If e.Button.ToString = "Left" Then
 
 
-                If compteurTC < 100 Then
+                If compteurTC <= 100 Then
                     TraceCompl(compteurTC).Pt2.x = e.X
                     TraceCompl(compteurTC).Pt2.y = e.Y
                     For index22 As Object = 1 To compteurPT 'recherche d'une ligne
@@ -836,7 +841,8 @@ Partial Public Class Form1
 
         If ToolStripStatusLabel1.Text = Etat18 Then
             If e.Button.ToString = "Left" Then
-                If compteurTC < 100 Then
+                ' Two entries are taken, so at most 98 may already be used.
+                If compteurTC < 99 Then
 
                     ' Reserves two entries at once. Entry n-1 becomes a type 2 line and entry n a
                     ' type 3 entry, and both start at the same snapped point.

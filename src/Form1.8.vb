@@ -56,8 +56,9 @@ Partial Public Class Form1
     Private Sub TreeView1_BeforeSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeView1.BeforeSelect
         Try
             ' In BeforeSelect, SelectedNode is still the node being left, so this clears the old
-            ' highlight. Non-numeric text or no selection throws and is ignored.
-            Trace(TreeView1.SelectedNode.Text).CheckPT = False
+            ' highlight: a point for a numbered node, otherwise the trace of a prefixed one. Other
+            ' text or no selection throws and is ignored.
+            If IsNumeric(TreeView1.SelectedNode.Text) Then Trace(TreeView1.SelectedNode.Text).CheckPT = False
             Dim posit As String
             posit = Mid(TreeView1.SelectedNode.Text, 3)
             TraceCompl(posit).CheckPT = False

@@ -43,8 +43,8 @@ Partial Public Class Form1
     Public Sub InitForm2(ByVal e As Integer)
         Form2.Text = "Détail de la donnée cinématique  : " & e
         Form2.Tag = e
-        Trace(Me.Tag).Pt2bis.x = Trace(Me.Tag).Pt2.x
-        Trace(Me.Tag).Pt2bis.y = Trace(Me.Tag).Pt2.y
+        Trace(e).Pt2bis.x = Trace(e).Pt2.x
+        Trace(e).Pt2bis.y = Trace(e).Pt2.y
         ' Dir False selects RadioButton4. Otherwise equal y gives horizontal and equal x gives
         ' vertical. A zero-length vector matches both and is shown as horizontal because y is
         ' tested first.

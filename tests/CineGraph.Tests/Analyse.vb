@@ -49,6 +49,28 @@ Public Class Analyse
     End Sub
 
     <Fact>
+    Public Sub UneVitesseConnueHorizontaleDonneAussiLeCentre()
+        Ecran.Lancer(Sub()
+                         Dim f = Ecran.Principal()
+                         ' Turning about (100, 100), not drawn: point 1 above it moves horizontally at
+                         ' 2 m.s-1, point 2 at 100 px on its right moves vertically.
+                         Ecran.Placer(f, New Point(100, 60), New Point(200, 100))
+                         With f.Trace(1)
+                             .Dir = True
+                             .Pt2 = Point(150, 60)
+                             .IntensiteC = True
+                             .Intensite = 2
+                         End With
+                         f.ListeResult(1).connu = True
+                         f.ListeResult(1).index = 1
+                         f.Trace(2).Dir = True
+                         f.Trace(2).Pt2 = Point(200, 40)
+                         f.AnalyserLeRésultatToolStripMenuItem.PerformClick()
+                         Assert.Equal("5", f.ModuleTheo(2))
+                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LeResultatDonneLaVitesseTheoriqueEtLErreur()
         Ecran.Lancer(Sub()
                          Dim f = Ecran.Principal()

@@ -36,6 +36,8 @@ Public Class Fichiers
                          Ecran.Reponse = DialogResult.Yes
                          f.NouveuToolStripMenuItem.PerformClick()
                          Assert.Equal(0, f.compteurPT)
+                         Ecran.Fichier(Nothing)    ' a cancelled save leaves the saved study as it is
+                         f.EnregistrerToolStripMenuItem.PerformClick()
                          Assert.Equal(0, f.compteurTC)
                          Assert.Equal(0, f.TreeView1.Nodes(1).Nodes.Count)
                          Ecran.Fichier(chemin)
@@ -67,9 +69,11 @@ Public Class Fichiers
     End Sub
 
     <Fact>
-    Public Sub UnFichierDontLaRacineNEstPasCineGraphEstRefuse()
+    Public Sub UnFichierDontLaRacineNEstPasCineGraphOuIllisibleEstRefuse()
         Dim chemin = Ecran.Temporaire()
         IO.File.WriteAllText(chemin, "<Autre><BAME/></Autre>")
+        Dim abime = Ecran.Temporaire()
+        IO.File.WriteAllText(abime, "<CineGraph><BAME>")
         Ecran.Lancer(Sub()
                          Dim f = Ecran.Principal()
                          Etude(f)
@@ -77,10 +81,14 @@ Public Class Fichiers
                          Ecran.Fichier(chemin)
                          f.OuvrirToolStripMenuItem.PerformClick()
                          Assert.Contains("Fichier xml non compatible.", Ecran.Messages)
+                         Ecran.Fichier(abime)
+                         f.OuvrirToolStripMenuItem.PerformClick()
+                         Assert.Equal("Problème d'ouverture du script.", Ecran.Messages.Last())
                          Assert.Equal(2, f.compteurPT)
                          Assert.Equal(1, f.compteurTC)
                          Assert.Equal("manivelle", f.Trace(1).Commentaire)
                      End Sub)
         IO.File.Delete(chemin)
+        IO.File.Delete(abime)
     End Sub
 End Class

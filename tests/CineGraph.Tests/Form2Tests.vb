@@ -50,6 +50,9 @@ Public Class Form2Tests
                          Assert.True(f.Trace(1).Dir)
                          Assert.Equal(250, f.Trace(1).Pt2.x)
                          Assert.Equal(180, f.Trace(1).Pt2.y)
+                         ' Opening the window again keeps the point's end as it was.
+                         Ecran.Noeud(f, "1")
+                         Assert.Equal(New Point(250, 180), New Point(f.Trace(1).Pt2bis.x, f.Trace(1).Pt2bis.y))
                      End Sub)
     End Sub
 

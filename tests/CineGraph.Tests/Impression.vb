@@ -51,12 +51,19 @@ Public Class Impression
                              .TextBox1.Text = "10"
                              .Button1.PerformClick()
                          End With
+                         ' A circle centred on (400, 500), printed with the photo scrolled down.
+                         f.Button11.PerformClick()
+                         Ecran.Clic(f, 400, 500)
+                         Ecran.Clic(f, 450, 500)
+                         Global.CineGraph.My.MyProject.Forms.Form8.VScrollBar1.Value = 600
                          Dim feuille = Imprimer(f, Nothing)
                          Assert.Equal(Color.Blue.ToArgb(), feuille.GetPixel(100, 295).ToArgb())
                          ' The arrow: 10 m.s-1 at 1000^1.5 / 3000 px each, to the right.
                          Assert.Equal(Color.Brown.ToArgb(), feuille.GetPixel(150, 300).ToArgb())
                          Assert.Equal(Color.Brown.ToArgb(), feuille.GetPixel(200, 300).ToArgb())
                          Assert.Equal(205, f.Trace(1).PtExt.x)
+                         ' Its centre cross stays on its centre.
+                         Assert.True(Encre(feuille, New Rectangle(398, 502, 5, 2)) > 0)
                      End Sub)
     End Sub
 

@@ -27,6 +27,7 @@ Public Class Points
         Ecran.Lancer(Sub()
                          Dim f = Ecran.Principal()
                          Ecran.Placer(f, New Point(100, 100), New Point(200, 100), New Point(300, 100))
+                         f.Trace(3).Dir = True
                          f.TreeView1.SelectedNode = f.TreeView1.Nodes(1).Nodes(1)
                          Ecran.Reponse = DialogResult.No
                          Ecran.Declencher(f.TreeView1, "OnKeyDown", New KeyEventArgs(Keys.Delete))
@@ -37,6 +38,9 @@ Public Class Points
                          Assert.Equal(300, f.Trace(2).Coords.x)
                          Assert.Equal({"1", "2"}, f.TreeView1.Nodes(1).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
                          Assert.Equal({"PointDonne.1", "PointDonne.2"}, f.TreeView1.Nodes(2).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+                         ' A point placed in the freed slot starts blank.
+                         Ecran.Placer(f, New Point(400, 100))
+                         Assert.False(f.Trace(3).Dir)
                      End Sub)
     End Sub
 

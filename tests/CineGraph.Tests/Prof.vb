@@ -81,8 +81,37 @@ Public Class Prof
                          Dim rapport = Ecran.Messages.Last()
                          Assert.StartsWith("Rapport :", rapport)
                          Assert.Contains("1 point(s) mal(s) placé(s).", rapport)
+                         ' The misplaced point is not compared with another one.
+                         Assert.DoesNotContain("mal(s) défini(s)", rapport)
                          Assert.Contains("Le bilan cinématique du document analysé devait donner comme résultats :", rapport)
                      End Sub)
         IO.File.Delete(reference)
+    End Sub
+
+    <Fact>
+    Public Sub LaReferenceSuitLaVueMemeAvecUnPointDePlusEtUnFichierIllisibleEstSignale()
+        Dim reference = Ecran.Temporaire()
+        Dim abime = Ecran.Temporaire()
+        IO.File.WriteAllText(abime, "<CineGraph><BAME>")
+        Ecran.Lancer(Sub()
+                         Dim f = Ecran.Principal()
+                         Ecran.Placer(f, New Point(100, 100), New Point(140, 100), New Point(200, 100))
+                         Global.CineGraph.My.MyProject.Forms.Form8.HScrollBar1.Value = 530
+                         f.SaveXML(reference)
+                     End Sub)
+        Ecran.Lancer(Sub()
+                         Dim f = Ecran.Principal()
+                         Ecran.Placer(f, New Point(70, 100), New Point(110, 100))
+                         Debloquer(f, Global.CineGraph.My.MySettings.Default.mdp)
+                         Ecran.Fichier(reference)
+                         f.ComparerToolStripMenuItem.PerformClick()
+                         ' Saved with the photo 30 px further right: all three of its points follow.
+                         Assert.Equal({70, 110, 170}, {f.TraceC(1).Coords.x, f.TraceC(2).Coords.x, f.TraceC(3).Coords.x})
+                         Ecran.Fichier(abime)
+                         f.ComparerToolStripMenuItem.PerformClick()
+                         Assert.Equal("Problème d'ouverture du script.", Ecran.Messages.Last())
+                     End Sub)
+        IO.File.Delete(reference)
+        IO.File.Delete(abime)
     End Sub
 End Class
