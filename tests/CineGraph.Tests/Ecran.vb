@@ -72,6 +72,12 @@ Public Class Ecran
     Private Shared Chemins As Queue(Of String)
 
     Private Shared Sub RepondreAuxFichiers(ByVal f As Form)
+        ' Mono's file dialog makes the pictures' thumbnails on another thread that waits on this
+        ' one: closing it before they are done locks both, so the dialog gets time to finish.
+        For i = 1 To 20
+            Application.DoEvents()
+            Thread.Sleep(25)
+        Next
         Dim chemin = Chemins.Dequeue()
         If chemin Is Nothing Then
             f.DialogResult = DialogResult.Cancel
