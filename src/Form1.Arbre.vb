@@ -76,8 +76,7 @@ Partial Public Class Form1
             Form3.Hide()
             Dim delete As Object
             delete = MsgBox("Voulez vous supprimer cet élément ?", MsgBoxStyle.YesNo)
-            ' 6 is the Yes result of MsgBox.
-            If delete = 6 Then
+            If delete = vbYes Then
                 Select Case TreeView1.SelectedNode.Text
                     Case "Image du système" 'suppression image
                         ToolStripStatusLabel1.Text = Etat0
@@ -226,7 +225,7 @@ Partial Public Class Form1
                     ChargementImage()
                 Else : Dim imagecharge As Object
                     imagecharge = MsgBox("Voulez vous supprimer cette image ?", MsgBoxStyle.YesNo)
-                    If imagecharge = 6 Then ChargementImage()
+                    If imagecharge = vbYes Then ChargementImage()
                 End If
 
             Case "Bilan des vitesses"

@@ -17,8 +17,8 @@ Partial Public Class Form1
 
         OpenFileDialog1.Title = Etat1
         Select Case OpenFileDialog1.ShowDialog()
-            ' 1 is DialogResult.OK; on cancel the trace keeps its current image.
-            Case 1
+            ' On cancel the trace keeps its current image.
+            Case DialogResult.OK
                 ImageFond = OpenFileDialog1.FileName.ToString     'récupération du chemin de l'image
                 NomImage = OpenFileDialog1.SafeFileName.ToString    'récupération du nom de fichier uniquement
                 ' The extension comes without the dot, e.g. "photo.jpg": 9 - 6 = 3 gives

@@ -238,8 +238,7 @@ Partial Public Class Form1
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim reponse
         reponse = MsgBox("Etes vous certain de vouloir tout supprimer ?", MsgBoxStyle.YesNo)
-        ' 6 is the numeric value of MsgBoxResult.Yes.
-        If reponse = 6 Then raz()
+        If reponse = vbYes Then raz()
 
     End Sub
 
