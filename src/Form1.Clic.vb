@@ -59,31 +59,31 @@ Partial Public Class Form1
         'selection et suppresion de point
         If ToolStripStatusLabel1.Text = Etat0 Then
 
-            For index8 As Object = 1 To compteurPT
+            For i As Object = 1 To compteurPT
 
                 ' Hit test with strict ±4 comparisons. The click must fall within 3 pixels of the
                 ' point on each axis, a 7-by-7 pixel box. The same test is used throughout this
                 ' method.
-                If e.X < Trace(index8).Coords.x + 4 And e.X > Trace(index8).Coords.x - 4 And e.Y < Trace(index8).Coords.y + 4 And e.Y > Trace(index8).Coords.y - 4 Then
+                If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
                     ' Only one point is selected at a time. Selection among TraceCompl entries is
                     ' kept separately and is not cleared here.
-                    For index9 As Object = 1 To compteurPT
-                        Trace(index9).CheckPT = False
+                    For j As Object = 1 To compteurPT
+                        Trace(j).CheckPT = False
 
                     Next
-                    Trace(index8).CheckPT = True
+                    Trace(i).CheckPT = True
                     'gestion du bouton droit
                     If e.Button.ToString = "Right" Then
                         Dim a As Object = MsgBox("Voulez vous supprimer cette donnée ?", MsgBoxStyle.YesNo)
                         If a = vbYes Then
-                            Select Case index8
+                            Select Case i
                                 Case "1"
                                     ' Points and their results move down together, so
                                     ' ListeResult(i) stays paired with Trace(i). Each case starts
                                     ' the shift at the deleted index.
-                                    For index10 As Object = 1 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 1 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     ' Point nodes are labelled 1 to compteurPT and velocity nodes
@@ -93,65 +93,65 @@ Partial Public Class Form1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "2"
-                                    For index10 As Object = 2 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 2 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "3"
-                                    For index10 As Object = 3 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 3 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "4"
-                                    For index10 As Object = 4 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 4 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "5"
-                                    For index10 As Object = 5 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 5 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "6"
-                                    For index10 As Object = 6 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 6 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "7"
-                                    For index10 As Object = 7 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 7 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "8"
-                                    For index10 As Object = 8 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 8 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
                                     TreeView1.Nodes(2).LastNode.Remove()
                                 Case "9"
-                                    For index10 As Object = 9 To compteurPT - 1
-                                        Trace(index10) = Trace(index10 + 1)
-                                        ListeResult(index10) = ListeResult(index10 + 1)
+                                    For k As Object = 9 To compteurPT - 1
+                                        Trace(k) = Trace(k + 1)
+                                        ListeResult(k) = ListeResult(k + 1)
                                     Next
                                     compteurPT = compteurPT - 1
                                     TreeView1.Nodes(1).LastNode.Remove()
@@ -170,31 +170,31 @@ Partial Public Class Form1
                 End If
             Next
 
-            For index8 As Object = 1 To compteurTC
+            For i As Object = 1 To compteurTC
 
-                If e.X < TraceCompl(index8).coords.x + 4 And e.X > TraceCompl(index8).coords.x - 4 And e.Y < TraceCompl(index8).coords.y + 4 And e.Y > TraceCompl(index8).coords.y - 4 Then
-                    For index9 As Object = 1 To compteurTC
-                        TraceCompl(index9).CheckPT = False
+                If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                    For j As Object = 1 To compteurTC
+                        TraceCompl(j).CheckPT = False
                     Next
-                    TraceCompl(index8).CheckPT = True
+                    TraceCompl(i).CheckPT = True
                     'gestion du bouton droit
                     If e.Button.ToString = "Right" Then
                         Dim a As Object = MsgBox("Voulez vous supprimer ce tracé complémentaire ?", MsgBoxStyle.YesNo)
                         If a = vbYes Then
                             ' Shifts the later entries down one slot so indices stay contiguous
                             ' from 1 to compteurTC.
-                            For index10 As Object = index8 To compteurTC
-                                TraceCompl(index10) = TraceCompl(index10 + 1)
+                            For k As Object = i To compteurTC
+                                TraceCompl(k) = TraceCompl(k + 1)
                             Next
                             compteurTC = compteurTC - 1
-                            For index10 As Object = index8 To compteurTC
+                            For k As Object = i To compteurTC
                                 ' Keeps each tree child k-1 labelled with the number k of the
                                 ' entry it stands for. Each node takes the two-character prefix
                                 ' (P., L., V. or C.) of the node after it plus its new number, and
                                 ' then the last node is dropped. Example: deleting entry 2 of P.1,
                                 ' L.2, V.3, P.4 leaves P.1, V.2, P.3. Every label must keep a
                                 ' two-character prefix for this to work.
-                                TreeView1.Nodes(3).Nodes.Item(index10 - 1).Text = Strings.Left(TreeView1.Nodes(3).Nodes.Item(index10).Text, 2) & index10
+                                TreeView1.Nodes(3).Nodes.Item(k - 1).Text = Strings.Left(TreeView1.Nodes(3).Nodes.Item(k).Text, 2) & k
                             Next
                             TreeView1.Nodes(3).LastNode.Remove()
                             Exit For
@@ -239,18 +239,18 @@ Partial Public Class Form1
             Dim debutLigneAuto As Boolean = False
             If e.Button.ToString = "Left" Then
                 If compteurTC < 100 Then
-                    For index9 As Object = 1 To compteurTC 'recherche d'un bipoint existant
+                    For i As Object = 1 To compteurTC 'recherche d'un bipoint existant
                         ' Only lines (type 2) and vectors (type 4) carry a direction to turn.
-                        If e.X < TraceCompl(index9).coords.x + 4 And e.X > TraceCompl(index9).coords.x - 4 And e.Y < TraceCompl(index9).coords.y + 4 And e.Y > TraceCompl(index9).coords.y - 4 And (TraceCompl(index9).type = 2 Or TraceCompl(index9).type = 4) Then
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 And (TraceCompl(i).type = 2 Or TraceCompl(i).type = 4) Then
                             compteurTC = compteurTC + 1
-                            TraceCompl(compteurTC).coords.x = TraceCompl(index9).coords.x
-                            TraceCompl(compteurTC).coords.y = TraceCompl(index9).coords.y
+                            TraceCompl(compteurTC).coords.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).coords.y = TraceCompl(i).coords.y
                             ' Turns the source direction a quarter turn about its start. With d =
                             ' Pt2 - coords, the new end is coords + (d.y, -d.x). Example: start
                             ' (100, 100) and end (110, 100) give a new end at (100, 90), straight
                             ' up on screen because y grows downward.
-                            TraceCompl(compteurTC).Pt2.x = TraceCompl(index9).Pt2.y - TraceCompl(index9).coords.y + TraceCompl(index9).coords.x
-                            TraceCompl(compteurTC).Pt2.y = TraceCompl(index9).coords.x + TraceCompl(index9).coords.y - TraceCompl(index9).Pt2.x
+                            TraceCompl(compteurTC).Pt2.x = TraceCompl(i).Pt2.y - TraceCompl(i).coords.y + TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).Pt2.y = TraceCompl(i).coords.x + TraceCompl(i).coords.y - TraceCompl(i).Pt2.x
                             TraceCompl(compteurTC).type = 2
                             debutLigneAuto = True
                             ' Jumping to 4000 stops at the first match and skips the normal
@@ -259,16 +259,16 @@ Partial Public Class Form1
                         End If
                     Next
 
-                    For index9 As Object = 1 To compteurPT 'recherche d'une normale existante
+                    For i As Object = 1 To compteurPT 'recherche d'une normale existante
                         ' Only points with Dir set are used as normals.
-                        If e.X < Trace(index9).Coords.x + 4 And e.X > Trace(index9).Coords.x - 4 And e.Y < Trace(index9).Coords.y + 4 And e.Y > Trace(index9).Coords.y - 4 And Trace(index9).Dir Then
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 And Trace(i).Dir Then
                             compteurTC = compteurTC + 1
-                            TraceCompl(compteurTC).coords.x = Trace(index9).Coords.x
-                            TraceCompl(compteurTC).coords.y = Trace(index9).Coords.y
+                            TraceCompl(compteurTC).coords.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).coords.y = Trace(i).Coords.y
                             ' Same quarter turn as for lines, taken from the point's own start and
                             ' end.
-                            TraceCompl(compteurTC).Pt2.x = Trace(index9).Pt2.y - Trace(index9).Coords.y + Trace(index9).Coords.x
-                            TraceCompl(compteurTC).Pt2.y = Trace(index9).Coords.x - Trace(index9).Pt2.x + Trace(index9).Coords.y
+                            TraceCompl(compteurTC).Pt2.x = Trace(i).Pt2.y - Trace(i).Coords.y + Trace(i).Coords.x
+                            TraceCompl(compteurTC).Pt2.y = Trace(i).Coords.x - Trace(i).Pt2.x + Trace(i).Coords.y
                             TraceCompl(compteurTC).type = 2
                             debutLigneAuto = True
                             GoTo 4000
@@ -305,35 +305,35 @@ Partial Public Class Form1
             If e.Button.ToString = "Left" Then
                 If compteurTC < 100 Then
                     'marge couche limite
-                    For index18 As Object = 1 To compteurPT 'recherche d'une normale existante
+                    For i As Object = 1 To compteurPT 'recherche d'une normale existante
                         ' Only points with IntensiteC set can be copied as vectors.
-                        If e.X < Trace(index18).Coords.x + 4 And e.X > Trace(index18).Coords.x - 4 And e.Y < Trace(index18).Coords.y + 4 And e.Y > Trace(index18).Coords.y - 4 And Trace(index18).IntensiteC Then
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 And Trace(i).IntensiteC Then
                             compteurTC = compteurTC + 1
                             ' The 10-pixel shift on both axes is larger than the 4-pixel hit box,
                             ' so the copy's start and the source's start never answer the same
                             ' click.
-                            TraceCompl(compteurTC).coords.x = Trace(index18).Coords.x + 10
-                            TraceCompl(compteurTC).coords.y = Trace(index18).Coords.y + 10
+                            TraceCompl(compteurTC).coords.x = Trace(i).Coords.x + 10
+                            TraceCompl(compteurTC).coords.y = Trace(i).Coords.y + 10
                             Dim a As Object
                             Dim b As Object
                             ' When Sens is False, (a, b) is start minus end, and the copy points
                             ' the same way as the source. When Sens is True, it is end minus
                             ' start, and the copy is reversed.
-                            If Trace(index18).Sens = False Then
-                                a = Trace(index18).Coords.x - Trace(index18).Pt2.x
-                                b = Trace(index18).Coords.y - Trace(index18).Pt2.y
+                            If Trace(i).Sens = False Then
+                                a = Trace(i).Coords.x - Trace(i).Pt2.x
+                                b = Trace(i).Coords.y - Trace(i).Pt2.y
                             Else
-                                a = 0 - Trace(index18).Coords.x + Trace(index18).Pt2.x
-                                b = 0 - Trace(index18).Coords.y + Trace(index18).Pt2.y
+                                a = 0 - Trace(i).Coords.x + Trace(i).Pt2.x
+                                b = 0 - Trace(i).Coords.y + Trace(i).Pt2.y
                             End If
                             ' Example: start (50, 50), end (60, 50). Sens False gives a vector
                             ' from (60, 60) to (70, 60). Sens True gives one from (60, 60) to (50,
                             ' 60).
-                            TraceCompl(compteurTC).Pt2.x = Trace(index18).Coords.x - a + 10
-                            TraceCompl(compteurTC).Pt2.y = Trace(index18).Coords.y - b + 10
+                            TraceCompl(compteurTC).Pt2.x = Trace(i).Coords.x - a + 10
+                            TraceCompl(compteurTC).Pt2.y = Trace(i).Coords.y - b + 10
                             ' The intensity is copied as is, not recomputed from the copy's
                             ' length.
-                            TraceCompl(compteurTC).Intensite = Trace(index18).Intensite
+                            TraceCompl(compteurTC).Intensite = Trace(i).Intensite
                             TraceCompl(compteurTC).type = 4
                             debutLigneAuto = True
                             ' Jumping to 4001 skips the vector search, so a click on a normal
@@ -342,16 +342,16 @@ Partial Public Class Form1
                         End If
                     Next
 
-                    For index9 As Object = 1 To compteurTC 'recherche d'une ligne existante
-                        If e.X < TraceCompl(index9).coords.x + 4 And e.X > TraceCompl(index9).coords.x - 4 And e.Y < TraceCompl(index9).coords.y + 4 And e.Y > TraceCompl(index9).coords.y - 4 And TraceCompl(index9).type = 4 Then
+                    For i As Object = 1 To compteurTC 'recherche d'une ligne existante
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 And TraceCompl(i).type = 4 Then
                             compteurTC = compteurTC + 1
                             ' Copying a copy repeats the shift, so repeated clicks build a
                             ' diagonal row of parallel vectors 10 pixels apart.
-                            TraceCompl(compteurTC).coords.x = TraceCompl(index9).coords.x + 10
-                            TraceCompl(compteurTC).coords.y = TraceCompl(index9).coords.y + 10
-                            TraceCompl(compteurTC).Pt2.x = TraceCompl(index9).Pt2.x + 10
-                            TraceCompl(compteurTC).Pt2.y = TraceCompl(index9).Pt2.y + 10
-                            TraceCompl(compteurTC).Intensite = TraceCompl(index9).Intensite
+                            TraceCompl(compteurTC).coords.x = TraceCompl(i).coords.x + 10
+                            TraceCompl(compteurTC).coords.y = TraceCompl(i).coords.y + 10
+                            TraceCompl(compteurTC).Pt2.x = TraceCompl(i).Pt2.x + 10
+                            TraceCompl(compteurTC).Pt2.y = TraceCompl(i).Pt2.y + 10
+                            TraceCompl(compteurTC).Intensite = TraceCompl(i).Intensite
                             TraceCompl(compteurTC).type = 4
                             debutLigneAuto = True
                             Exit For
@@ -384,13 +384,13 @@ Partial Public Class Form1
 
         If ToolStripStatusLabel1.Text = Etat17 Then
             Dim debutLigneAuto As Boolean = False
-            Dim index25 As Object
+            Dim i As Object
             If e.Button.ToString = "Left" Then
                 If compteurTC < 100 Then
-                    ' index25 is declared outside the loop so that, after Exit For, it still holds
+                    ' i is declared outside the loop so that, after Exit For, it still holds
                     ' the matched vector's index for the lines below.
-                    For index25 = 1 To compteurTC
-                        If e.X < TraceCompl(index25).coords.x + 4 And e.X > TraceCompl(index25).coords.x - 4 And e.Y < TraceCompl(index25).coords.y + 4 And e.Y > TraceCompl(index25).coords.y - 4 And TraceCompl(index25).type = 4 Then
+                    For i = 1 To compteurTC
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 And TraceCompl(i).type = 4 Then
                             debutLigneAuto = True
                             Exit For
 
@@ -403,11 +403,11 @@ Partial Public Class Form1
                 If debutLigneAuto = True Then
                     ' Form3.Tag must hold the index of the ListeResult entry being edited. CInt
                     ' throws if the Tag cannot be converted to an integer.
-                    ListeResult(CInt(Form3.Tag)).index = index25
+                    ListeResult(CInt(Form3.Tag)).index = i
                     Form3.Label1.Text = "Vecteur associé :"
-                    Form3.Label2.Text = "V." & index25
+                    Form3.Label2.Text = "V." & i
                     Form3.Button1.Enabled = True
-                    Form3.Label3.Text = TraceCompl(index25).Intensite & " m.s-1"
+                    Form3.Label3.Text = TraceCompl(i).Intensite & " m.s-1"
                     ToolStripStatusLabel1.Text = Etat0
                     TraceAccro.trace = False
                     TraceAccro2.trace = False
@@ -431,29 +431,29 @@ Partial Public Class Form1
                     ' Snap targets are tried in this order: the raw click, points, points' PtExt
                     ' when IntensiteC is set, entries' starts, and vectors' PtExt. Each hit
                     ' overwrites the previous one, so the last matching target in this order wins.
-                    For index14 As Object = 1 To compteurPT 'recherche d'un point existant
-                        If e.X < Trace(index14).Coords.x + 4 And e.X > Trace(index14).Coords.x - 4 And e.Y < Trace(index14).Coords.y + 4 And e.Y > Trace(index14).Coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = Trace(index14).Coords.x
-                            TraceCompl(compteurTC).Pt2.y = Trace(index14).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'un point existant
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).Pt2.y = Trace(i).Coords.y
                         End If
-                        If Trace(index14).IntensiteC Then
-                            If e.X < Trace(index14).PtExt.x + 4 And e.X > Trace(index14).PtExt.x - 4 And e.Y < Trace(index14).PtExt.y + 4 And e.Y > Trace(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = Trace(index14).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = Trace(index14).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = Trace(i).PtExt.y
                             End If
                         End If
                     Next
                     ' The scan includes the entry being finished, so a click near its own start
                     ' ends the line on that start.
-                    For index14 As Object = 1 To compteurTC 'recherche d'une point existant
-                        If e.X < TraceCompl(index14).coords.x + 4 And e.X > TraceCompl(index14).coords.x - 4 And e.Y < TraceCompl(index14).coords.y + 4 And e.Y > TraceCompl(index14).coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = TraceCompl(index14).coords.x
-                            TraceCompl(compteurTC).Pt2.y = TraceCompl(index14).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une point existant
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).Pt2.y = TraceCompl(i).coords.y
                         End If
-                        If TraceCompl(index14).type = 4 Then
-                            If e.X < TraceCompl(index14).PtExt.x + 4 And e.X > TraceCompl(index14).PtExt.x - 4 And e.Y < TraceCompl(index14).PtExt.y + 4 And e.Y > TraceCompl(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = TraceCompl(index14).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = TraceCompl(index14).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = TraceCompl(i).PtExt.y
                             End If
 
                         End If
@@ -491,30 +491,30 @@ Partial Public Class Form1
                     TraceCompl(compteurTC).coords.x = e.X
                     TraceCompl(compteurTC).coords.y = e.Y
                     ' Same snap order as for the line's end point, so the last match wins.
-                    For index14 As Object = 1 To compteurPT 'recherche d'un point existant
-                        If e.X < Trace(index14).Coords.x + 4 And e.X > Trace(index14).Coords.x - 4 And e.Y < Trace(index14).Coords.y + 4 And e.Y > Trace(index14).Coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = Trace(index14).Coords.x
-                            TraceCompl(compteurTC).coords.y = Trace(index14).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'un point existant
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).coords.y = Trace(i).Coords.y
                         End If
-                        If Trace(index14).IntensiteC Then
-                            If e.X < Trace(index14).PtExt.x + 4 And e.X > Trace(index14).PtExt.x - 4 And e.Y < Trace(index14).PtExt.y + 4 And e.Y > Trace(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = Trace(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = Trace(index14).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = Trace(i).PtExt.y
                             End If
                         End If
                     Next
 
                     ' The scan reaches compteurTC, which is the entry being built. Matching it
                     ' copies its own coordinates and changes nothing.
-                    For index14 As Object = 1 To compteurTC 'recherche d'une ligne
-                        If e.X < TraceCompl(index14).coords.x + 4 And e.X > TraceCompl(index14).coords.x - 4 And e.Y < TraceCompl(index14).coords.y + 4 And e.Y > TraceCompl(index14).coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = TraceCompl(index14).coords.x
-                            TraceCompl(compteurTC).coords.y = TraceCompl(index14).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une ligne
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).coords.y = TraceCompl(i).coords.y
                         End If
-                        If TraceCompl(index14).type = 4 Then
-                            If e.X < TraceCompl(index14).PtExt.x + 4 And e.X > TraceCompl(index14).PtExt.x - 4 And e.Y < TraceCompl(index14).PtExt.y + 4 And e.Y > TraceCompl(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = TraceCompl(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = TraceCompl(index14).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = TraceCompl(i).PtExt.y
                             End If
 
                         End If
@@ -541,27 +541,27 @@ Partial Public Class Form1
                 If compteurTC <= 100 Then
                     TraceCompl(compteurTC).Pt2.x = e.X
                     TraceCompl(compteurTC).Pt2.y = e.Y
-                    For index20 As Object = 1 To compteurPT 'recherche d'un point existant
-                        If e.X < Trace(index20).Coords.x + 4 And e.X > Trace(index20).Coords.x - 4 And e.Y < Trace(index20).Coords.y + 4 And e.Y > Trace(index20).Coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = Trace(index20).Coords.x
-                            TraceCompl(compteurTC).Pt2.y = Trace(index20).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'un point existant
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).Pt2.y = Trace(i).Coords.y
                         End If
-                        If Trace(index20).IntensiteC Then
-                            If e.X < Trace(index20).PtExt.x + 4 And e.X > Trace(index20).PtExt.x - 4 And e.Y < Trace(index20).PtExt.y + 4 And e.Y > Trace(index20).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = Trace(index20).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = Trace(index20).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = Trace(i).PtExt.y
                             End If
                         End If
                     Next
-                    For index20 As Object = 1 To compteurTC 'recherche d'une ligne
-                        If e.X < TraceCompl(index20).coords.x + 4 And e.X > TraceCompl(index20).coords.x - 4 And e.Y < TraceCompl(index20).coords.y + 4 And e.Y > TraceCompl(index20).coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = TraceCompl(index20).coords.x
-                            TraceCompl(compteurTC).Pt2.y = TraceCompl(index20).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une ligne
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).Pt2.y = TraceCompl(i).coords.y
                         End If
-                        If TraceCompl(index20).type = 4 Then
-                            If e.X < TraceCompl(index20).PtExt.x + 4 And e.X > TraceCompl(index20).PtExt.x - 4 And e.Y < TraceCompl(index20).PtExt.y + 4 And e.Y > TraceCompl(index20).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = TraceCompl(index20).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = TraceCompl(index20).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = TraceCompl(i).PtExt.y
                             End If
 
                         End If
@@ -603,28 +603,28 @@ Partial Public Class Form1
                     compteurTC = compteurTC + 1
                     TraceCompl(compteurTC).coords.x = e.X
                     TraceCompl(compteurTC).coords.y = e.Y
-                    For index14 As Object = 1 To compteurPT 'recherche d'une ligne
-                        If e.X < Trace(index14).Coords.x + 4 And e.X > Trace(index14).Coords.x - 4 And e.Y < Trace(index14).Coords.y + 4 And e.Y > Trace(index14).Coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = Trace(index14).Coords.x
-                            TraceCompl(compteurTC).coords.y = Trace(index14).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'une ligne
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).coords.y = Trace(i).Coords.y
                         End If
-                        If Trace(index14).IntensiteC Then
-                            If e.X < Trace(index14).PtExt.x + 4 And e.X > Trace(index14).PtExt.x - 4 And e.Y < Trace(index14).PtExt.y + 4 And e.Y > Trace(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = Trace(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = Trace(index14).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = Trace(i).PtExt.y
                             End If
                         End If
 
                     Next
-                    For index14 As Object = 1 To compteurTC 'recherche d'une ligne
-                        If e.X < TraceCompl(index14).coords.x + 4 And e.X > TraceCompl(index14).coords.x - 4 And e.Y < TraceCompl(index14).coords.y + 4 And e.Y > TraceCompl(index14).coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = TraceCompl(index14).coords.x
-                            TraceCompl(compteurTC).coords.y = TraceCompl(index14).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une ligne
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).coords.y = TraceCompl(i).coords.y
                         End If
-                        If TraceCompl(index14).type = 4 Then
-                            If e.X < TraceCompl(index14).PtExt.x + 4 And e.X > TraceCompl(index14).PtExt.x - 4 And e.Y < TraceCompl(index14).PtExt.y + 4 And e.Y > TraceCompl(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = TraceCompl(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = TraceCompl(index14).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = TraceCompl(i).PtExt.y
                             End If
 
                         End If
@@ -658,32 +658,32 @@ Partial Public Class Form1
                     ' vector stores 150.
                     TraceCompl(compteurTC).Intensite = (3000 / (TrackBar1.Value ^ 1.5)) * ((((TraceCompl(compteurTC).Pt2.x - TraceCompl(compteurTC).coords.x) ^ 2) + ((TraceCompl(compteurTC).Pt2.y - TraceCompl(compteurTC).coords.y) ^ 2)) ^ 0.5)
 
-                    For index15 As Object = 1 To compteurPT 'recherche d'un point existant
-                        If e.X < Trace(index15).Coords.x + 4 And e.X > Trace(index15).Coords.x - 4 And e.Y < Trace(index15).Coords.y + 4 And e.Y > Trace(index15).Coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = Trace(index15).Coords.x
-                            TraceCompl(compteurTC).Pt2.y = Trace(index15).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'un point existant
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).Pt2.y = Trace(i).Coords.y
                             ' Recomputed every time the end point snaps, so the stored intensity
                             ' always matches the final end point.
                             TraceCompl(compteurTC).Intensite = (3000 / (TrackBar1.Value ^ 1.5)) * ((((TraceCompl(compteurTC).Pt2.x - TraceCompl(compteurTC).coords.x) ^ 2) + ((TraceCompl(compteurTC).Pt2.y - TraceCompl(compteurTC).coords.y) ^ 2)) ^ 0.5)
                         End If
-                        If Trace(index15).IntensiteC Then
-                            If e.X < Trace(index15).PtExt.x + 4 And e.X > Trace(index15).PtExt.x - 4 And e.Y < Trace(index15).PtExt.y + 4 And e.Y > Trace(index15).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = Trace(index15).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = Trace(index15).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = Trace(i).PtExt.y
                                 TraceCompl(compteurTC).Intensite = (3000 / (TrackBar1.Value ^ 1.5)) * ((((TraceCompl(compteurTC).Pt2.x - TraceCompl(compteurTC).coords.x) ^ 2) + ((TraceCompl(compteurTC).Pt2.y - TraceCompl(compteurTC).coords.y) ^ 2)) ^ 0.5)
                             End If
                         End If
                     Next
-                    For index15 As Object = 1 To compteurTC 'recherche d'une ligne
-                        If e.X < TraceCompl(index15).coords.x + 4 And e.X > TraceCompl(index15).coords.x - 4 And e.Y < TraceCompl(index15).coords.y + 4 And e.Y > TraceCompl(index15).coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = TraceCompl(index15).coords.x
-                            TraceCompl(compteurTC).Pt2.y = TraceCompl(index15).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une ligne
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).Pt2.y = TraceCompl(i).coords.y
                             TraceCompl(compteurTC).Intensite = (3000 / (TrackBar1.Value ^ 1.5)) * ((((TraceCompl(compteurTC).Pt2.x - TraceCompl(compteurTC).coords.x) ^ 2) + ((TraceCompl(compteurTC).Pt2.y - TraceCompl(compteurTC).coords.y) ^ 2)) ^ 0.5)
                         End If
-                        If TraceCompl(index15).type = 4 Then
-                            If e.X < TraceCompl(index15).PtExt.x + 4 And e.X > TraceCompl(index15).PtExt.x - 4 And e.Y < TraceCompl(index15).PtExt.y + 4 And e.Y > TraceCompl(index15).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = TraceCompl(index15).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = TraceCompl(index15).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = TraceCompl(i).PtExt.y
                                 TraceCompl(compteurTC).Intensite = (3000 / (TrackBar1.Value ^ 1.5)) * ((((TraceCompl(compteurTC).Pt2.x - TraceCompl(compteurTC).coords.x) ^ 2) + ((TraceCompl(compteurTC).Pt2.y - TraceCompl(compteurTC).coords.y) ^ 2)) ^ 0.5)
                             End If
                         End If
@@ -726,27 +726,27 @@ Partial Public Class Form1
                     compteurTC = compteurTC + 1
                     TraceCompl(compteurTC).coords.x = e.X
                     TraceCompl(compteurTC).coords.y = e.Y
-                    For index14 As Object = 1 To compteurPT 'recherche d'une ligne
-                        If e.X < Trace(index14).Coords.x + 4 And e.X > Trace(index14).Coords.x - 4 And e.Y < Trace(index14).Coords.y + 4 And e.Y > Trace(index14).Coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = Trace(index14).Coords.x
-                            TraceCompl(compteurTC).coords.y = Trace(index14).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'une ligne
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).coords.y = Trace(i).Coords.y
                         End If
-                        If Trace(index14).IntensiteC Then
-                            If e.X < Trace(index14).PtExt.x + 4 And e.X > Trace(index14).PtExt.x - 4 And e.Y < Trace(index14).PtExt.y + 4 And e.Y > Trace(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = Trace(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = Trace(index14).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = Trace(i).PtExt.y
                             End If
                         End If
                     Next
-                    For index14 As Object = 1 To compteurTC 'recherche d'une point existant
-                        If e.X < TraceCompl(index14).coords.x + 4 And e.X > TraceCompl(index14).coords.x - 4 And e.Y < TraceCompl(index14).coords.y + 4 And e.Y > TraceCompl(index14).coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = TraceCompl(index14).coords.x
-                            TraceCompl(compteurTC).coords.y = TraceCompl(index14).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une point existant
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).coords.y = TraceCompl(i).coords.y
                         End If
-                        If TraceCompl(index14).type = 4 Then
-                            If e.X < TraceCompl(index14).PtExt.x + 4 And e.X > TraceCompl(index14).PtExt.x - 4 And e.Y < TraceCompl(index14).PtExt.y + 4 And e.Y > TraceCompl(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = TraceCompl(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = TraceCompl(index14).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = TraceCompl(i).PtExt.y
                             End If
 
                         End If
@@ -771,27 +771,27 @@ Partial Public Class Form1
                 If compteurTC <= 100 Then
                     TraceCompl(compteurTC).Pt2.x = e.X
                     TraceCompl(compteurTC).Pt2.y = e.Y
-                    For index22 As Object = 1 To compteurPT 'recherche d'une ligne
-                        If e.X < Trace(index22).Coords.x + 4 And e.X > Trace(index22).Coords.x - 4 And e.Y < Trace(index22).Coords.y + 4 And e.Y > Trace(index22).Coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = Trace(index22).Coords.x
-                            TraceCompl(compteurTC).Pt2.y = Trace(index22).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'une ligne
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).Pt2.y = Trace(i).Coords.y
                         End If
-                        If Trace(index22).IntensiteC Then
-                            If e.X < Trace(index22).PtExt.x + 4 And e.X > Trace(index22).PtExt.x - 4 And e.Y < Trace(index22).PtExt.y + 4 And e.Y > Trace(index22).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = Trace(index22).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = Trace(index22).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = Trace(i).PtExt.y
                             End If
                         End If
                     Next
-                    For index22 As Object = 1 To compteurTC 'recherche d'une ligne existante
-                        If e.X < TraceCompl(index22).coords.x + 4 And e.X > TraceCompl(index22).coords.x - 4 And e.Y < TraceCompl(index22).coords.y + 4 And e.Y > TraceCompl(index22).coords.y - 4 Then
-                            TraceCompl(compteurTC).Pt2.x = TraceCompl(index22).coords.x
-                            TraceCompl(compteurTC).Pt2.y = TraceCompl(index22).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une ligne existante
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).Pt2.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).Pt2.y = TraceCompl(i).coords.y
                         End If
-                        If TraceCompl(index22).type = 4 Then
-                            If e.X < TraceCompl(index22).PtExt.x + 4 And e.X > TraceCompl(index22).PtExt.x - 4 And e.Y < TraceCompl(index22).PtExt.y + 4 And e.Y > TraceCompl(index22).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).Pt2.x = TraceCompl(index22).PtExt.x
-                                TraceCompl(compteurTC).Pt2.y = TraceCompl(index22).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).Pt2.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).Pt2.y = TraceCompl(i).PtExt.y
                             End If
 
                         End If
@@ -851,35 +851,35 @@ Partial Public Class Form1
                     TraceCompl(compteurTC).coords.y = e.Y
                     TraceCompl(compteurTC - 1).coords.x = e.X
                     TraceCompl(compteurTC - 1).coords.y = e.Y
-                    For index14 As Object = 1 To compteurPT 'recherche d'une ligne
-                        If e.X < Trace(index14).Coords.x + 4 And e.X > Trace(index14).Coords.x - 4 And e.Y < Trace(index14).Coords.y + 4 And e.Y > Trace(index14).Coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = Trace(index14).Coords.x
-                            TraceCompl(compteurTC).coords.y = Trace(index14).Coords.y
-                            TraceCompl(compteurTC - 1).coords.x = Trace(index14).Coords.x
-                            TraceCompl(compteurTC - 1).coords.y = Trace(index14).Coords.y
+                    For i As Object = 1 To compteurPT 'recherche d'une ligne
+                        If e.X < Trace(i).Coords.x + 4 And e.X > Trace(i).Coords.x - 4 And e.Y < Trace(i).Coords.y + 4 And e.Y > Trace(i).Coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC).coords.y = Trace(i).Coords.y
+                            TraceCompl(compteurTC - 1).coords.x = Trace(i).Coords.x
+                            TraceCompl(compteurTC - 1).coords.y = Trace(i).Coords.y
                         End If
-                        If Trace(index14).IntensiteC Then
-                            If e.X < Trace(index14).PtExt.x + 4 And e.X > Trace(index14).PtExt.x - 4 And e.Y < Trace(index14).PtExt.y + 4 And e.Y > Trace(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = Trace(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = Trace(index14).PtExt.y
-                                TraceCompl(compteurTC - 1).coords.x = Trace(index14).PtExt.x
-                                TraceCompl(compteurTC - 1).coords.y = Trace(index14).PtExt.y
+                        If Trace(i).IntensiteC Then
+                            If e.X < Trace(i).PtExt.x + 4 And e.X > Trace(i).PtExt.x - 4 And e.Y < Trace(i).PtExt.y + 4 And e.Y > Trace(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = Trace(i).PtExt.y
+                                TraceCompl(compteurTC - 1).coords.x = Trace(i).PtExt.x
+                                TraceCompl(compteurTC - 1).coords.y = Trace(i).PtExt.y
                             End If
                         End If
                     Next
-                    For index14 As Object = 1 To compteurTC 'recherche d'une ligne
-                        If e.X < TraceCompl(index14).coords.x + 4 And e.X > TraceCompl(index14).coords.x - 4 And e.Y < TraceCompl(index14).coords.y + 4 And e.Y > TraceCompl(index14).coords.y - 4 Then
-                            TraceCompl(compteurTC).coords.x = TraceCompl(index14).coords.x
-                            TraceCompl(compteurTC).coords.y = TraceCompl(index14).coords.y
-                            TraceCompl(compteurTC - 1).coords.x = TraceCompl(index14).coords.x
-                            TraceCompl(compteurTC - 1).coords.y = TraceCompl(index14).coords.y
+                    For i As Object = 1 To compteurTC 'recherche d'une ligne
+                        If e.X < TraceCompl(i).coords.x + 4 And e.X > TraceCompl(i).coords.x - 4 And e.Y < TraceCompl(i).coords.y + 4 And e.Y > TraceCompl(i).coords.y - 4 Then
+                            TraceCompl(compteurTC).coords.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC).coords.y = TraceCompl(i).coords.y
+                            TraceCompl(compteurTC - 1).coords.x = TraceCompl(i).coords.x
+                            TraceCompl(compteurTC - 1).coords.y = TraceCompl(i).coords.y
                         End If
-                        If TraceCompl(index14).type = 4 Then
-                            If e.X < TraceCompl(index14).PtExt.x + 4 And e.X > TraceCompl(index14).PtExt.x - 4 And e.Y < TraceCompl(index14).PtExt.y + 4 And e.Y > TraceCompl(index14).PtExt.y - 4 Then
-                                TraceCompl(compteurTC).coords.x = TraceCompl(index14).PtExt.x
-                                TraceCompl(compteurTC).coords.y = TraceCompl(index14).PtExt.y
-                                TraceCompl(compteurTC - 1).coords.x = TraceCompl(index14).PtExt.x
-                                TraceCompl(compteurTC - 1).coords.y = TraceCompl(index14).PtExt.y
+                        If TraceCompl(i).type = 4 Then
+                            If e.X < TraceCompl(i).PtExt.x + 4 And e.X > TraceCompl(i).PtExt.x - 4 And e.Y < TraceCompl(i).PtExt.y + 4 And e.Y > TraceCompl(i).PtExt.y - 4 Then
+                                TraceCompl(compteurTC).coords.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC).coords.y = TraceCompl(i).PtExt.y
+                                TraceCompl(compteurTC - 1).coords.x = TraceCompl(i).PtExt.x
+                                TraceCompl(compteurTC - 1).coords.y = TraceCompl(i).PtExt.y
                             End If
 
                         End If
