@@ -117,7 +117,7 @@ Partial Public Class Form1
         End If
     End Sub
     Public Sub CorrectionAuto()
-        Dim x, y, nbcentrerota, nbIntensiteC, coordsctresx, coordsctresy, vitctres, intctres, i, j, nbcoordsC, cocoxferm, cocoyferm, cointersectxferm, cointersectyferm, cocoxouv, cocoyouv, cointersectxouv, cointersectyouv As Object
+        Dim x, y, nbcentrerota, nbIntensiteC, coordsctresx, coordsctresy, rayonctres, intctres, i, j, nbcoordsC, cocoxferm, cocoyferm, cointersectxferm, cointersectyferm, cocoxouv, cocoyouv, cointersectxouv, cointersectyouv As Object
         nbcentrerota = 0
         coordsctresx = 0
         coordsctresy = 0
@@ -185,9 +185,9 @@ Partial Public Class Form1
             If cointersectxouv = cocoxouv Then coordsctresx = cocoxouv : coordsctresy = coordsctresx * pente2 + intercepte2
             If cointersectxferm = cocoxferm Then coordsctresx = cocoxferm : coordsctresy = coordsctresx * pente1 + intercepte1
             ' Parallel normals, two vertical ones among them, give no finite centre, so every
-            ' unknown point takes the known speed; vitctres = −1 flags this case for Resolution.
+            ' unknown point takes the known speed; rayonctres = −1 flags this case for Resolution.
             If pente1 = pente2 Or (Double.IsInfinity(pente1) And Double.IsInfinity(pente2)) Then
-                vitctres = -1
+                rayonctres = -1
                 intctres = 0
                 For y = 1 To compteurPT
                     If Trace(y).Dir = True And Trace(y).IntensiteC = True Then
@@ -202,23 +202,23 @@ Partial Public Class Form1
             texteReso = " Système non résoluble."
             Exit Sub
         Else
-            vitctres = 0
+            rayonctres = 0
             intctres = 0
             For y = 1 To compteurPT
                 If Trace(y).Dir = True And Trace(y).IntensiteC = True Then
                     Try
-                        ' Despite its name this is the distance from the point of known speed to
-                        ' the centre; −1 on failure sends Resolution to the uniform-speed case.
-                        vitctres = (Math.Pow(Trace(y).Coords.x - coordsctresx, 2) + Math.Pow(Trace(y).Coords.y - coordsctresy, 2)) ^ 0.5
+                        ' The distance from the point of known speed to the centre; −1 on failure
+                        ' sends Resolution to the uniform-speed case.
+                        rayonctres = (Math.Pow(Trace(y).Coords.x - coordsctresx, 2) + Math.Pow(Trace(y).Coords.y - coordsctresy, 2)) ^ 0.5
                     Catch ex As Exception
-                        vitctres = -1
+                        rayonctres = -1
                     End Try
                     intctres = Trace(y).Intensite
                 End If
             Next
         End If
 Resolution:
-        If vitctres = -1 Then
+        If rayonctres = -1 Then
             For i = 1 To compteurPT
                 ' Only points of unknown speed that are not the centre get a theoretical value;
                 ' other entries of ModuleTheo keep their content.
@@ -231,7 +231,7 @@ Resolution:
             ' Known speed over its radius is the angular speed, and each point's speed is that
             ' times its own radius. Example: 2 at radius 40 gives 0.05, so a point at radius 100
             ' gets 5.
-            grands = CDbl(intctres / vitctres)
+            grands = CDbl(intctres / rayonctres)
             For i = 1 To compteurPT
                 If ListeResult(i).connu = False And Trace(i).centrerota = False Then
                     ModuleTheo(i) = grands * (Math.Pow(Trace(i).Coords.x - coordsctresx, 2) + Math.Pow(Trace(i).Coords.y - coordsctresy, 2)) ^ 0.5

@@ -311,20 +311,20 @@ Partial Public Class Form1
 
             ' dessin de cercle
             If TraceCompl(j).type = 3 Then
-                Dim erreur, ecoulX, ecoulY, hh As Single
+                Dim diametre, ecoulX, ecoulY, rayon As Single
 
                 ' determination du rayon
-                hh = ((TraceCompl(j).coords.x - TraceCompl(j).Pt2.x) ^ 2 + (TraceCompl(j).coords.y - TraceCompl(j).Pt2.y) ^ 2) ^ 0.5
-                ecoulX = TraceCompl(j).coords.x - hh
-                ecoulY = TraceCompl(j).coords.y - hh
-                erreur = 2 * hh
+                rayon = ((TraceCompl(j).coords.x - TraceCompl(j).Pt2.x) ^ 2 + (TraceCompl(j).coords.y - TraceCompl(j).Pt2.y) ^ 2) ^ 0.5
+                ecoulX = TraceCompl(j).coords.x - rayon
+                ecoulY = TraceCompl(j).coords.y - rayon
+                diametre = 2 * rayon
 
                 Dim PenPT As New Pen(TraceCompl(j).coul.Color, 1)
                 PenPT.DashStyle = Drawing2D.DashStyle.Dash
 
                 ' The Try keeps a failing arc from stopping the rest of the redraw.
                 Try
-                    Backbuffer.Graphics.DrawArc(PenPT, ecoulX, ecoulY, erreur, erreur, 0, 360)
+                    Backbuffer.Graphics.DrawArc(PenPT, ecoulX, ecoulY, diametre, diametre, 0, 360)
                 Catch ex As Exception
 
                 End Try

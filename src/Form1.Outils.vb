@@ -246,15 +246,15 @@ Partial Public Class Form1
     End Sub
     Public Sub SaveXML(ByVal fichiercopie As String)
         Dim racine, action, bame, trace2, resultat, caract As XmlElement, td As XmlDocument = New XmlDocument
-        Dim chemin_fichier As String = fichiercopie, domaine As Integer
+        Dim chemin_fichier As String = fichiercopie, i As Integer
         racine = td.CreateElement("CineGraph")
         racine.SetAttribute("version", "0.0")
         bame = td.CreateElement("BAME")
         ' Index 0 is included because it carries the background image path. The TRACEANNEXE and
         ' RESULTAT loops start at 1.
-        For domaine = 0 To compteurPT
+        For i = 0 To compteurPT
             action = td.CreateElement("ACTION")
-            With Trace(domaine)
+            With Trace(i)
                 ' Non-string values are converted implicitly with the current culture, so Booleans
                 ' become "True"/"False" and the decimal separator follows the machine's settings.
                 action.SetAttribute("PT2X", .Pt2.x)
@@ -272,9 +272,9 @@ Partial Public Class Form1
             bame.AppendChild(action)
         Next
         trace2 = td.CreateElement("TRACEANNEXE")
-        For domaine = 1 To compteurTC
+        For i = 1 To compteurTC
             action = td.CreateElement("ELEMENT")
-            With TraceCompl(domaine)
+            With TraceCompl(i)
                 action.SetAttribute("PT2X", .Pt2.x)
                 action.SetAttribute("PT2Y", .Pt2.y)
                 action.SetAttribute("COORDX", .coords.x)
@@ -290,9 +290,9 @@ Partial Public Class Form1
             trace2.AppendChild(action)
         Next
         resultat = td.CreateElement("RESULTAT")
-        For domaine = 1 To compteurPT
+        For i = 1 To compteurPT
             action = td.CreateElement("ACTION")
-            With ListeResult(domaine)
+            With ListeResult(i)
                 action.SetAttribute("CONNU", .connu)
                 action.SetAttribute("INDES", .index)
             End With
