@@ -19,8 +19,8 @@ Partial Public Class Form1
         Select Case OpenFileDialog1.ShowDialog()
             ' On cancel the trace keeps its current image.
             Case DialogResult.OK
-                ImageFond = OpenFileDialog1.FileName.ToString     'récupération du chemin de l'image
-                NomImage = OpenFileDialog1.SafeFileName.ToString    'récupération du nom de fichier uniquement
+                ImageFond = OpenFileDialog1.FileName     'récupération du chemin de l'image
+                NomImage = OpenFileDialog1.SafeFileName    'récupération du nom de fichier uniquement
                 ' The extension comes without the dot, e.g. "photo.jpg": 9 - 6 = 3 gives
                 ' "jpg"; with no dot InStrRev is 0, so the whole name comes back.
                 Extension = Microsoft.VisualBasic.Right(NomImage, Len(NomImage) - InStrRev(NomImage, ".")) 'récupération de l'extension pour tester le type de fichier <.JPG;.TIF;.PNG...>

@@ -231,7 +231,7 @@ Resolution:
             ' Known speed over its radius is the angular speed, and each point's speed is that
             ' times its own radius. Example: 2 at radius 40 gives 0.05, so a point at radius 100
             ' gets 5.
-            grands = CDbl(intctres / rayonctres)
+            grands = intctres / rayonctres
             For i = 1 To compteurPT
                 If ListeResult(i).connu = False And Trace(i).centrerota = False Then
                     ModuleTheo(i) = grands * (Math.Pow(Trace(i).Coords.x - coordsctresx, 2) + Math.Pow(Trace(i).Coords.y - coordsctresy, 2)) ^ 0.5
@@ -253,7 +253,6 @@ Resolution:
             For j = 1 To compteurPT
                 If ListeResult(j).connu = False And Trace(j).centrerota = False Then
                     ' Each listed error is for that point alone, not the sum built above.
-                    vitesse2 = 0
                     vitesse2 = Math.Abs((CDbl(ModuleTheo(j)) - TraceCompl(ListeResult(j).index).Intensite) / CDbl(ModuleTheo(j))) * 100
                     texteReso &= vbNewLine & "Vitesse " & j & " = " & ModuleTheo(j) & " m.s-1 soit " & vitesse2 & " % d'erreur"
                 End If
@@ -265,11 +264,8 @@ Resolution:
 #Region "Impression"
     Public Sub couleur(ByVal e As Integer)
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim couleurstyloch As System.Drawing.Color
-            couleurstyloch = New System.Drawing.Color
-            couleurstyloch = ColorDialog1.Color
             ' Cancelling the dialog leaves the pen of TraceCompl(e) unchanged.
-            TraceCompl(e).coul = New Pen(couleurstyloch, 1)
+            TraceCompl(e).coul = New Pen(ColorDialog1.Color, 1)
         End If
     End Sub
     Public Sub impression()

@@ -19,7 +19,6 @@ Partial Public Class Form1
         Dim i, j, k, l, m
         Dim n As Single, ptcentreR As New Coord, ptext As New Coord
         Dim VitessePt, VitessePt2, VitessePt3 As Coord
-        Dim Pnt As New Point(0, 0)
 
         ' programme prinsipal de dessin du graphique
 

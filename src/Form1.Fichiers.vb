@@ -76,7 +76,6 @@ Partial Public Class Form1
         Dim oxmlnodesoeur As XmlNode
         Dim oXMLNodeEnfant As XmlNode
         InstanceRES = 0
-        Dim Instancecarac As Integer = 0
         Dim Instancepoints As Integer = 0
         Dim InstanceTC As Integer = 0
 
@@ -339,7 +338,7 @@ Partial Public Class Form1
         If Not (oXMLNode Is Nothing) Then
 
             ' récupérer sa valeur
-            Return CStr(oXMLNode.InnerText)
+            Return oXMLNode.InnerText
 
         Else
             ' il n'existe pas : retourner une chaine nulle
@@ -419,7 +418,6 @@ Partial Public Class Form1
         Dim oxmlnodesoeurC As XmlNode
         Dim oXMLNodeEnfantC As XmlNode
         InstanceRES = 0
-        Dim Instancecaracc As Integer = 0
         Dim Instancepointsc As Integer = 0
         Dim InstanceTCc As Integer = 0
 

@@ -15,7 +15,6 @@ Partial Public Class Form1
         ' Declared without a type, these are Object, and all arithmetic on them is late-bound.
         Dim decaly, decalx
 
-        Dim Pt0 As New Point(0, 0)
         ' The scroll bars are centred on 500, so a value of 500 means no shift. A value of 620
         ' moves the drawing down by 120 px.
         decaly = Form8.VScrollBar1.Value - 500

@@ -7,30 +7,29 @@ Partial Public Class Form1
     Public Sub InitForm3(ByVal e As Integer)
         Form3.Text = "Détail de la donnée cinématique  : " & e
         Form3.Tag = e
-        Dim indice As Object = e
         ' A known point shows its own magnitude. Otherwise index refers into TraceCompl, and 0
         ' means no vector has been linked yet.
-        If ListeResult(indice).connu = True Then
+        If ListeResult(e).connu = True Then
             Form3.Label1.Text = "Donnée dans le bilan des données cinématiques initiales"
             Form3.Label2.Text = ""
-            Form3.Label3.Text = Trace(ListeResult(indice).index).Intensite & " m.s-1"
+            Form3.Label3.Text = Trace(ListeResult(e).index).Intensite & " m.s-1"
             Form3.Button1.Enabled = False
         Else
-            If ListeResult(indice).index = 0 Then
+            If ListeResult(e).index = 0 Then
                 Form3.Label1.Text = "Vecteur associé non défini"
                 Form3.Label3.Text = "??  m.s-1"
                 Form3.Label2.Text = ""
                 Form3.Button1.Enabled = True
             Else
                 Form3.Label1.Text = "Vecteur associé :"
-                Form3.Label2.Text = "V." & ListeResult(indice).index
-                Form3.Label3.Text = TraceCompl(ListeResult(indice).index).Intensite & "  m.s-1"
+                Form3.Label2.Text = "V." & ListeResult(e).index
+                Form3.Label3.Text = TraceCompl(ListeResult(e).index).Intensite & "  m.s-1"
                 Form3.Button1.Enabled = True
             End If
         End If
         ' This runs after the known/unknown branch so that a rotation centre overrides whatever
         ' labels were set above.
-        If Trace(indice).centrerota = True Then
+        If Trace(e).centrerota = True Then
             Form3.Label1.Text = "Centre de rotation"
             Form3.Label2.Text = ""
             Form3.Label3.Text = ""
@@ -246,7 +245,7 @@ Partial Public Class Form1
     End Sub
     Public Sub SaveXML(ByVal fichiercopie As String)
         Dim racine, action, bame, trace2, resultat, caract As XmlElement, td As XmlDocument = New XmlDocument
-        Dim chemin_fichier As String = fichiercopie, i As Integer
+        Dim i As Integer
         racine = td.CreateElement("CineGraph")
         racine.SetAttribute("version", "0.0")
         bame = td.CreateElement("BAME")
@@ -315,6 +314,6 @@ Partial Public Class Form1
         racine.AppendChild(resultat)
         td.AppendChild(racine)
         ' An existing file at this path is overwritten.
-        td.Save(chemin_fichier)
+        td.Save(fichiercopie)
     End Sub
 End Class
