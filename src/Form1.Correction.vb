@@ -227,34 +227,34 @@ Resolution:
                 End If
             Next
         Else
-            Dim grands As Double
+            Dim vitesseAngulaire As Double
             ' Known speed over its radius is the angular speed, and each point's speed is that
             ' times its own radius. Example: 2 at radius 40 gives 0.05, so a point at radius 100
             ' gets 5.
-            grands = intctres / rayonctres
+            vitesseAngulaire = intctres / rayonctres
             For i = 1 To compteurPT
                 If ListeResult(i).connu = False And Trace(i).centrerota = False Then
-                    ModuleTheo(i) = grands * (Math.Pow(Trace(i).Coords.x - coordsctresx, 2) + Math.Pow(Trace(i).Coords.y - coordsctresy, 2)) ^ 0.5
+                    ModuleTheo(i) = vitesseAngulaire * (Math.Pow(Trace(i).Coords.x - coordsctresx, 2) + Math.Pow(Trace(i).Coords.y - coordsctresy, 2)) ^ 0.5
                 End If
             Next
         End If
-        Dim vitesse2 As Object = 0
+        Dim erreurRelative As Object = 0
         For j = 1 To compteurPT
             If ListeResult(j).connu = False And Trace(j).centrerota = False Then
                 ' Relative error in percent against the theoretical value, summed over all unknown
                 ' points; theory 5 and drawn 4.5 give 10.
-                vitesse2 = vitesse2 + Math.Abs((CDbl(ModuleTheo(j)) - TraceCompl(ListeResult(j).index).Intensite) / CDbl(ModuleTheo(j))) * 100
+                erreurRelative = erreurRelative + Math.Abs((CDbl(ModuleTheo(j)) - TraceCompl(ListeResult(j).index).Intensite) / CDbl(ModuleTheo(j))) * 100
             End If
         Next
         If rapporteleve = True Then
             ' Truncated, not rounded, to two decimals: 12.3456 becomes 12.34.
-            texteReso &= "     Erreur relative : " & Math.Truncate(vitesse2 * 100) / 100 & " %"
+            texteReso &= "     Erreur relative : " & Math.Truncate(erreurRelative * 100) / 100 & " %"
         Else
             For j = 1 To compteurPT
                 If ListeResult(j).connu = False And Trace(j).centrerota = False Then
                     ' Each listed error is for that point alone, not the sum built above.
-                    vitesse2 = Math.Abs((CDbl(ModuleTheo(j)) - TraceCompl(ListeResult(j).index).Intensite) / CDbl(ModuleTheo(j))) * 100
-                    texteReso &= vbNewLine & "Vitesse " & j & " = " & ModuleTheo(j) & " m.s-1 soit " & vitesse2 & " % d'erreur"
+                    erreurRelative = Math.Abs((CDbl(ModuleTheo(j)) - TraceCompl(ListeResult(j).index).Intensite) / CDbl(ModuleTheo(j))) * 100
+                    texteReso &= vbNewLine & "Vitesse " & j & " = " & ModuleTheo(j) & " m.s-1 soit " & erreurRelative & " % d'erreur"
                 End If
             Next
         End If
