@@ -69,7 +69,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TreeView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeView1.KeyDown
-        If e.KeyValue.ToString = Keys.Delete Then
+        If e.KeyValue = Keys.Delete Then
             ' Editors are hidden first so none stays open on an entry whose index is about to
             ' shift.
             Form2.Hide()
