@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Détail du point Tag de Form1 : direction, vitesse connue et son sens, centre de rotation,
-''' commentaire. InitForm2 (Form1.9.vb) remplit la fenêtre, Valider écrit les choix dans
+''' commentaire. InitForm2 (Form1.Outils.vb) remplit la fenêtre, Valider écrit les choix dans
 ''' Form1.Trace(Tag) et Form1.ListeResult(Tag).
 ''' </summary>
 Public Class Form2

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Résultat du point Tag de Form1, rempli par InitForm3 (Form1.9.vb). Button1 associe un vecteur
-''' tracé : le clic suivant sur un vecteur (Form1_MouseClick en Etat17) le lie au point.
+''' Résultat du point Tag de Form1, rempli par InitForm3 (Form1.Outils.vb). Button1 associe un
+''' vecteur tracé : le clic suivant sur un vecteur (Form1_MouseClick en Etat17) le lie au point.
 ''' </summary>
 Public Class Form3
 

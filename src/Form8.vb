@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Positionnement de l'image de fond. Form1 dessine la photo à (HScrollBar1 - 500,
-''' 30 + VScrollBar1 - 500) à l'échelle 1 + ValZoom / 20 ; MEPImage (Form1.13.vb) garde le tracé
+''' 30 + VScrollBar1 - 500) à l'échelle 1 + ValZoom / 20 ; MEPImage (Form1.Menus.vb) garde le tracé
 ''' du premier positionnement dans TraceM2 et TracecomplM2.
 ''' </summary>
 Public Class Form8
