@@ -38,6 +38,8 @@ Partial Public Class Form1
                     ToolStripStatusLabel1.Text = Etat0
                     TreeView1.Nodes(0).FirstNode.Text = "Sans image"        'vire le nom de l'image
                 End Try
+            Case Else
+                ToolStripStatusLabel1.Text = Etat0
         End Select
         majgraph()
     End Sub

@@ -41,6 +41,7 @@ Public Class Image
                          Ecran.Noeud(f, "Image du système")
                          Assert.Equal({"Voulez vous supprimer cette image ?"}, Ecran.Messages)
                          Assert.Equal(chemin, f.Trace(0).ImageFond)
+                         Assert.Equal("En attente de commande", f.ToolStripStatusLabel1.Text)
                      End Sub)
     End Sub
 
