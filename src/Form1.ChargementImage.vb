@@ -30,17 +30,14 @@ Partial Public Class Form1
 
                     ' The first child of the first root node holds the image name.
                     TreeView1.Nodes(0).FirstNode.Text = NomImage
-                    ToolStripStatusLabel1.Text = Etat0
                 Catch ex As Exception
                     ' The path is cleared so the redraw does not use a path that failed.
                     Trace(0).ImageFond = ""
                     MsgBox("Erreur d'ouverture de l'image" & vbCrLf & "Opération annulée", MsgBoxStyle.Critical)
-                    ToolStripStatusLabel1.Text = Etat0
                     TreeView1.Nodes(0).FirstNode.Text = "Sans image"        'vire le nom de l'image
                 End Try
-            Case Else
-                ToolStripStatusLabel1.Text = Etat0
         End Select
+        ToolStripStatusLabel1.Text = Etat0
         majgraph()
     End Sub
 
